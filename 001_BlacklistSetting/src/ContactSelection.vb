@@ -1,0 +1,459 @@
+Option Explicit On 
+Imports Microsoft.WindowsMobile.PocketOutlook
+Imports OpenNETCF.Phone.Sim
+
+''' <summary>
+''' Contact picker for the blocked and allowed lists kept on Main_Settings. The list being edited is
+''' whichever of BlackListBox or WhiteListBox is visible there. Column 1 of each ListView holds the
+''' number and is the key used everywhere.
+''' </summary>
+Public Class ContactSelection
+
+    Dim Loaded As Boolean
+    ''' <summary>
+    ''' Pipe-joined copies of WhiteListBox and BlackListBox, for example "|3331234567|021555".
+    ''' ColorizeAndCheck rebuilds them, and the ItemCheck handlers read them to decide which ticks
+    ''' are locked.
+    ''' </summary>
+    Dim WhiteGreen As String = ""
+    Dim BlackRed As String = ""
+
+
+    ''' <summary>
+    ''' Cancelling leaves both lists as they were; only the checkbox ticks on this form are left
+    ''' unsaved.
+    ''' </summary>
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbortMnu.Click
+        On Error Resume Next
+        Me.Hide()
+        Main_Settings.Show()
+        Main_Settings.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Applies the ticked rows of the visible tab to the list being edited on Main_Settings. A
+    ''' ticked row that is in the opposite list is removed from it first. Errors are skipped, not
+    ''' reported.
+    ''' </summary>
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectMnu.Click
+        On Error Resume Next
+        Dim _CeCheckWasChecked As Integer
+        Dim x As Integer
+        Dim WhiteTickIndex As Integer
+        Dim k As Integer
+        Dim j As Integer
+        ' z and Y are filled once, before any change, so the duplicate checks below compare
+        ' against the lists as they stood when the menu was pressed.
+        Dim z As String = ""
+        Dim Y As String = ""
+        VibFeed()
+
+        With Main_Settings
+            ' This fills up a string with the BlackList and one with the WhiteList already inserted
+            ' They will be used in the code following
+            If .BlackListBox.Items.Count <> 0 Then
+                For i As Integer = 0 To .BlackListBox.Items.Count - 1
+                    Y = Y & "|" & .BlackListBox.Items(i).ToString
+                Next
+            End If
+            If .WhiteListBox.Items.Count <> 0 Then
+                For i As Integer = 0 To .WhiteListBox.Items.Count - 1
+                    z = z & "|" & .WhiteListBox.Items(i).ToString
+                Next
+            End If
+
+            ' Tab 0 is the phone contacts in ListView1, tab 1 the SIM contacts in ListView2. Ticks
+            ' on the tab not shown are not applied.
+            If PhoneTab.SelectedIndex = 0 Then
+                'here we turn on the trigger for black List
+                If .BlackListBox.Visible = True Then
+                    For _CeCheckWasChecked = 0 To ListView1.Items.Count - 1
+                        If ListView1.Items(_CeCheckWasChecked).Checked = True Then
+                            ' Green marks a number already in the allowed list. Blocking it
+                            ' removes every allowed entry whose text contains this number.
+                            If ListView1.Items(_CeCheckWasChecked).ForeColor = Drawing.Color.Green Then
+                                For k = 0 To Main_Settings.WhiteListBox.Items.Count - 1
+                                    If .WhiteListBox.Items(k).ToString.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .WhiteListBox.Items.RemoveAt(k)
+                                Next
+                            End If
+                            ' A number is added only if it appears nowhere in the snapshot Y,
+                            ' because the check is a substring test on the joined string.
+                            If Not Y.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .BlackListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
+                        End If
+                    Next
+                End If
+                If .WhiteListBox.Visible = True Then
+                    For _CeCheckWasChecked = 0 To ListView1.Items.Count - 1
+                        If ListView1.Items(_CeCheckWasChecked).Checked = True Then
+                            ' Red marks a number already in the blocked list. Allowing it removes
+                            ' it from the blocked list first.
+                            If ListView1.Items(_CeCheckWasChecked).ForeColor = Drawing.Color.Red Then
+                                For k = 0 To Main_Settings.BlackListBox.Items.Count - 1
+                                    If .BlackListBox.Items(k).ToString.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .BlackListBox.Items.RemoveAt(k)
+                                Next
+                            End If
+                            If Not z.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .WhiteListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
+                        End If
+                    Next
+                End If
+
+            ElseIf PhoneTab.SelectedIndex = 1 Then
+                If .BlackListBox.Visible = True Then
+                    For x = 0 To ListView2.Items.Count - 1
+                        If ListView2.Items(x).Checked = True Then
+                            If ListView2.Items(x).ForeColor = Drawing.Color.Green Then
+                                For WhiteTickIndex = 0 To Main_Settings.WhiteListBox.Items.Count - 1
+                                    If .WhiteListBox.Items(WhiteTickIndex).ToString.Contains(ListView2.Items(x).SubItems(1).Text) Then .WhiteListBox.Items.RemoveAt(WhiteTickIndex)
+                                Next
+                            End If
+                            If Not Y.Contains(ListView2.Items(x).SubItems(1).Text) Then .BlackListBox.Items.Add((ListView2.Items(x).SubItems(1).Text))
+                        End If
+                    Next
+                End If
+                If .WhiteListBox.Visible = True Then
+                    For x = 0 To ListView2.Items.Count - 1
+                        If ListView2.Items(x).Checked = True Then
+                            If ListView2.Items(x).ForeColor = Drawing.Color.Red Then
+                                For j = 0 To Main_Settings.BlackListBox.Items.Count - 1
+                                    If .BlackListBox.Items(j).ToString.Contains(ListView2.Items(x).SubItems(1).Text) Then .BlackListBox.Items.RemoveAt(j)
+                                Next
+                            End If
+                            If Not z.Contains(ListView2.Items(x).SubItems(1).Text) Then .WhiteListBox.Items.Add((ListView2.Items(x).SubItems(1).Text))
+                        End If
+                    Next
+                End If
+            End If
+        End With
+        ' Recolouring both views from the updated lists also refreshes BlackRed and WhiteGreen,
+        ' which the ItemCheck handlers depend on.
+        ColorizeAndCheck(ListView1)
+        ColorizeAndCheck(ListView2)
+        Main_Settings.Show()
+        Me.Hide()
+    End Sub
+
+    ''' <summary>
+    ''' Fills ListView1 with one row per non-empty number of each Outlook contact, and ListView2
+    ''' with one row per SIM phonebook entry. Each row is then coloured against the lists on
+    ''' Main_Settings.
+    ''' </summary>
+    Public Sub ContactLoad()
+        On Error Resume Next
+
+        Dim i As Integer
+        Dim p As String
+        Dim m As String
+        Dim n As String
+        Dim j As String
+        Dim k As String
+        Dim r As String
+        Dim l As String
+        Dim s As String
+        Dim AreaCodeIndex As String
+        Dim AreCodeLength As Integer
+        Dim _CeName As String
+        Dim _CePhone As String
+        Dim c As Integer
+        Dim x As Integer
+        Dim ListIndex As Integer
+        Me.Text = "Blacklist Setup"
+        ' Column 1 is set to zero width, so the number is hidden but still read through
+        ' SubItems(1).
+        ListView1.Columns(0).Width = Me.Width - 20 'Resize elements to fit the screen
+        ListView2.Columns(0).Width = Me.Width - 20 'Resize elements to fit the screen
+        ListView1.Columns(1).Width = 0
+        ListView2.Columns(1).Width = 0
+
+        Dim Pocketoutlook1 As New OutlookSession
+        Dim MySim As New Sim
+        Dim MySimPhoneBook As Phonebook = MySim.Phonebook
+        Dim nameProperty As System.ComponentModel.PropertyDescriptor
+
+        With Main_Settings
+
+            'Color rise for elements in the first view
+            For c = 0 To .WhiteListBox.Items.Count - 1
+                ' BlackRed and WhiteGreen are appended to here and not cleared first.
+                ' ColorizeAndCheck resets them on the next call.
+                WhiteGreen = WhiteGreen & "|" & .WhiteListBox.Items(c).ToString
+                ' DoEvents lets the screen repaint while a long contact list loads.
+                Application.DoEvents()
+            Next
+            For c = 0 To .BlackListBox.Items.Count - 1
+                BlackRed = BlackRed & "|" & .BlackListBox.Items(c).ToString
+                Application.DoEvents()
+            Next
+        End With
+
+        ' Blacklist/White list setup concerning Outlook Contacts 
+        nameProperty = Nothing
+        nameProperty.SetValue(Pocketoutlook1, "FirstName")
+        Pocketoutlook1.Contacts.Items.ApplySort(nameProperty, System.ComponentModel.ListSortDirection.Descending)
+
+        For c = 0 To Pocketoutlook1.Contacts.Items.Count - 1
+            ' We remove all the string marking country so that in the list there aren't contacts
+            ' with the same number once no matter the number format and both outlook and sim contacts
+            ' get situated in the same key: first one the Numbers with Country code, sceond the names
+            p = Pocketoutlook1.Contacts.Items(c).MobileTelephoneNumber
+            m = Pocketoutlook1.Contacts.Items(c).HomeTelephoneNumber
+            n = Pocketoutlook1.Contacts.Items(c).Home2TelephoneNumber
+            j = Pocketoutlook1.Contacts.Items(c).BusinessTelephoneNumber
+            k = Pocketoutlook1.Contacts.Items(c).Business2TelephoneNumber
+            s = Pocketoutlook1.Contacts.Items(c).RadioTelephoneNumber
+            r = Pocketoutlook1.Contacts.Items(c).CarTelephoneNumber
+            l = Pocketoutlook1.Contacts.Items(c).CompanyTelephoneNumber
+
+            ' The area code is taken from Main_Settings.AreaCodeTxt as it reads at load time.
+            ' Changing it later does not restrip rows that are already loaded.
+            AreaCodeIndex = Main_Settings.AreaCodeTxt.Text
+            AreCodeLength = Main_Settings.AreaCodeTxt.TextLength
+            ListView1.CheckBoxes = True
+
+            ' When the area-code text appears anywhere in the number, the first AreCodeLength
+            ' characters are cut, wherever the match was. With "+39", "+393331234567" becomes
+            ' "3331234567".
+            If p.Contains(AreaCodeIndex) Then p = p.Substring(AreCodeLength) ' Here we strip the area code 
+            ' Empty fields produce no row, so a contact gives between zero and eight rows, each
+            ' labelled with its field.
+            If p <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Mobile)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(p)}))
+            End If
+            If m.Contains(AreaCodeIndex) Then m = m.Substring(AreCodeLength) ' Here we strip the area code 
+            If m <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Home)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(m)}))
+            End If
+            If n.Contains(AreaCodeIndex) Then n = n.Substring(AreCodeLength) ' Here we strip the area code 
+            If n <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Home2)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(n)}))
+            End If
+            If j.Contains(AreaCodeIndex) Then j = j.Substring(AreCodeLength) ' Here we strip the area code 
+            If j <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Business)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(j)}))
+            End If
+            If k.Contains(AreaCodeIndex) Then k = k.Substring(AreCodeLength) ' Here we strip the area code 
+            If k <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Business2)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(k)}))
+            End If
+            If s.Contains(AreaCodeIndex) Then s = s.Substring(AreCodeLength) ' Here we strip the area code 
+            If s <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Radio)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(s)}))
+            End If
+            If r.Contains(AreaCodeIndex) Then r = r.Substring(AreCodeLength) ' Here we strip the area code 
+            If r <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Car)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(r)}))
+            End If
+            If l.Contains(AreaCodeIndex) Then l = l.Substring(AreCodeLength) ' Here we strip the area code 
+            If l <> "" Then                                                              ' from the phone number 
+                _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Company)"
+                ListView1.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(l)}))
+            End If
+
+            ' Only the row added last is coloured here. The Activated handler runs
+            ' ColorizeAndCheck, which recolours every row.
+            i = ListView1.Items.Count - 1
+
+            With Main_Settings
+                ' Red wins the colour when a number is in both lists, but its tick follows
+                ' whichever list is visible. The same rule applies to green below.
+                If BlackRed.Contains(ListView1.Items(i).SubItems(1).Text) Then
+                    If .BlackListBox.Visible = True Then
+                        ListView1.Items(i).ForeColor = Drawing.Color.Red
+                        ListView1.Items(i).Checked = True
+                    Else
+                        ListView1.Items(i).ForeColor = Drawing.Color.Red
+                        ListView1.Items(i).Checked = False
+                    End If
+                End If
+                If WhiteGreen.Contains(ListView1.Items(i).SubItems(1).Text) Then
+                    If .BlackListBox.Visible = True Then
+                        ListView1.Items(i).ForeColor = Drawing.Color.Green
+                        ListView1.Items(i).Checked = False
+                    Else
+                        ListView1.Items(i).ForeColor = Drawing.Color.Green
+                        ListView1.Items(i).Checked = True
+                    End If
+                End If
+            End With
+            Application.DoEvents()
+            Main_Settings.Refresh()
+        Next
+
+        ' Blacklist/White list setup concerning SIM Contacts 
+        nameProperty.SetValue(MySimPhoneBook, "FirstName")
+        For x = 0 To MySimPhoneBook.Count - 1
+            Application.DoEvents()
+            ' Text is the stored name and Address the stored number of the SIM entry.
+            _CeName = MySimPhoneBook(x).Text
+            _CePhone = MySimPhoneBook(x).Address                             ' Once I have attributed number and name to substring
+            AreaCodeIndex = Main_Settings.AreaCodeTxt.Text                                        ' ("_CePhone" and "_CeName") I put them into the List.
+            AreCodeLength = Main_Settings.AreaCodeTxt.TextLength
+            If _CePhone.Contains(AreaCodeIndex) Then _CePhone = _CePhone.Substring(AreCodeLength)
+            ' A SIM entry whose reading raised an error gets no row. The error is cleared so the
+            ' next entry is not skipped as well.
+            If Err.Number = 0 Then
+                ListView2.CheckBoxes = True
+                ListView2.Items.Add(New ListViewItem(New String() { _
+                    Trim(_CeName), _
+                            Trim(_CePhone)}))
+            Else
+                Err.Clear()
+            End If
+
+            ' ListIndex still points at the previous row when the current entry was skipped.
+            ListIndex = ListView2.Items.Count - 1
+
+            With Main_Settings
+                If BlackRed.Contains(ListView2.Items(ListIndex).SubItems(1).Text) Then
+                    If .BlackListBox.Visible = True Then
+                        ListView2.Items(ListIndex).ForeColor = Drawing.Color.Red
+                        ListView2.Items(ListIndex).Checked = True
+                    Else
+                        ListView2.Items(ListIndex).ForeColor = Drawing.Color.Red
+                        ListView2.Items(ListIndex).Checked = False
+                    End If
+                End If
+                If WhiteGreen.Contains(ListView2.Items(ListIndex).SubItems(1).Text) Then
+                    If .BlackListBox.Visible = True Then
+                        ListView2.Items(ListIndex).ForeColor = Drawing.Color.Green
+                        ListView2.Items(ListIndex).Checked = False
+                    Else
+                        ListView2.Items(ListIndex).ForeColor = Drawing.Color.Green
+                        ListView2.Items(ListIndex).Checked = True
+                    End If
+                End If
+            End With
+
+        Next
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Sets each row's colour and tick from the current lists: red for blocked, green for allowed,
+    ''' black for neither. A row is ticked only when its number is in the list being edited. Blocked
+    ''' is tested first, so a number in both lists shows red.
+    ''' </summary>
+    Public Sub ColorizeAndCheck(ByVal ListViewX As ListView) ' This function colors and checks the list elements
+        ' according to what is in the black/whitelists
+        On Error Resume Next
+        Dim _CeCheckWasChecked1 As Integer
+
+        ' Both strings are rebuilt from scratch here, so removals made in Main_Settings are
+        ' reflected.
+        WhiteGreen = ""
+        BlackRed = ""
+
+        With Main_Settings
+
+            For _CeCheckWasChecked1 = 0 To .WhiteListBox.Items.Count - 1
+                WhiteGreen = WhiteGreen & "|" & .WhiteListBox.Items(_CeCheckWasChecked1).ToString
+            Next
+
+            For _CeCheckWasChecked1 = 0 To .BlackListBox.Items.Count - 1
+                BlackRed = BlackRed & "|" & .BlackListBox.Items(_CeCheckWasChecked1).ToString
+            Next
+
+            For _CeCheckWasChecked1 = 0 To ListViewX.Items.Count - 1
+                If BlackRed.Contains(ListViewX.Items(_CeCheckWasChecked1).SubItems(1).Text) Then
+                    If .BlackListBox.Visible = True Then
+                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Red
+                        ListViewX.Items(_CeCheckWasChecked1).Checked = True
+                    Else
+                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Red
+                        ListViewX.Items(_CeCheckWasChecked1).Checked = False
+                    End If
+                ElseIf WhiteGreen.Contains(ListViewX.Items(_CeCheckWasChecked1).SubItems(1).Text) Then
+                    If .BlackListBox.Visible = True Then
+                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Green
+                        ListViewX.Items(_CeCheckWasChecked1).Checked = False
+                    Else
+                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Green
+                        ListViewX.Items(_CeCheckWasChecked1).Checked = True
+                    End If
+                Else
+                    ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Black
+                    ListViewX.Items(_CeCheckWasChecked1).Checked = False
+                End If
+            Next
+        End With
+
+        ' Clears any highlighted row so that only tick state and colour show list membership.
+        For _CeCheckWasChecked1 = 0 To ListViewX.SelectedIndices.Count
+            ListViewX.Items(ListViewX.SelectedIndices(_CeCheckWasChecked1)).Selected = False
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs every time the form is brought back, so edits made to the lists elsewhere show up here.
+    ''' </summary>
+    Private Sub ContactSelection_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        ColorizeAndCheck(ListView1)
+        ColorizeAndCheck(ListView2)
+    End Sub
+
+    Private Sub ContactSelection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ContactLoad()
+    End Sub
+
+
+    Private Sub ListView1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView1.ItemCheck
+        Dim z As String = ""
+        On Error Resume Next
+
+        ' Select Case compares Me.Visible against each list's visibility, and the first match
+        ' wins. While this form is shown, BlackRed is chosen if the blocked list is visible,
+        ' otherwise WhiteGreen.
+        Select Case Me.Visible
+            Case Main_Settings.BlackListBox.Visible
+                z = BlackRed
+            Case Main_Settings.WhiteListBox.Visible
+                z = WhiteGreen
+        End Select
+
+        ' A row whose number is already in the list being edited cannot be unticked: the new state
+        ' is forced back to Checked. This form therefore only adds to a list.
+        If e.CurrentValue = Windows.Forms.CheckState.Checked Then
+            If z.Contains(ListView1.Items(e.Index).SubItems(1).Text) Then e.NewValue = Windows.Forms.CheckState.Checked
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Same rule as ListView1_ItemCheck, for the SIM view.
+    ''' </summary>
+    Private Sub ListView2_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView2.ItemCheck
+        Dim z As String = ""
+        Select Case Me.Visible
+            Case Main_Settings.BlackListBox.Visible
+                z = BlackRed
+            Case Main_Settings.WhiteListBox.Visible
+                z = WhiteGreen
+        End Select
+        If e.CurrentValue = Windows.Forms.CheckState.Checked Then
+            If z.Contains(ListView2.Items(e.Index).SubItems(1).Text) Then e.NewValue = Windows.Forms.CheckState.Checked
+        End If
+    End Sub
+
+End Class

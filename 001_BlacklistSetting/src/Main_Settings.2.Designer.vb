@@ -1,0 +1,54 @@
+Partial Class Main_Settings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ImagesControlList As System.Windows.Forms.ImageList
+    Friend WithEvents BackPic As System.Windows.Forms.PictureBox
+    Friend WithEvents ImageSignalList As System.Windows.Forms.ImageList
+    Friend WithEvents ControlTimer As System.Windows.Forms.Timer
+    Friend WithEvents GeneralPanel As System.Windows.Forms.Panel
+    Friend WithEvents BlockAllPic As System.Windows.Forms.PictureBox
+    Friend WithEvents ScheduledPic As System.Windows.Forms.PictureBox
+    Friend WithEvents RadioBtnList As System.Windows.Forms.ImageList
+    Friend WithEvents EnableScheduleLbl As System.Windows.Forms.Label
+    Friend WithEvents LockAllLbl As System.Windows.Forms.Label
+    Friend WithEvents AllowAllLbl As System.Windows.Forms.Label
+    Friend WithEvents CheckPicList As System.Windows.Forms.ImageList
+    Friend WithEvents OptionsPanel As System.Windows.Forms.Panel
+    Friend WithEvents AllowVipPic As System.Windows.Forms.PictureBox
+    Friend WithEvents AutoPowerLbl As System.Windows.Forms.Label
+    Friend WithEvents EvenLockBlacklistLbl As System.Windows.Forms.Label
+    Friend WithEvents WindowsStartPic As System.Windows.Forms.PictureBox
+    Friend WithEvents AlwaysBlacklistPic As System.Windows.Forms.PictureBox
+    Friend WithEvents AllowVipListLbl As System.Windows.Forms.Label
+    Friend WithEvents AllowPic As System.Windows.Forms.PictureBox
+    Friend WithEvents ListPanel As System.Windows.Forms.Panel
+    Friend WithEvents ContactAddBtnPic As System.Windows.Forms.PictureBox
+    Friend WithEvents PatternBtnPic As System.Windows.Forms.PictureBox
+    Friend WithEvents WhiteListBtnPic As System.Windows.Forms.PictureBox
+    Friend WithEvents BlackListBtnPic As System.Windows.Forms.PictureBox
+    Friend WithEvents CandidateAddBtnPic As System.Windows.Forms.PictureBox
+    Friend WithEvents ContactDownBtn As System.Windows.Forms.PictureBox
+    Friend WithEvents CandidateDownBtn As System.Windows.Forms.PictureBox
+    Friend WithEvents DelBtnPic As System.Windows.Forms.PictureBox
+    Friend WithEvents DelDownBtn As System.Windows.Forms.PictureBox
+    Friend WithEvents BlackListBox As System.Windows.Forms.ListBox
+    Friend WithEvents PatternListBox As System.Windows.Forms.ListBox
+    Friend WithEvents WhiteListBox As System.Windows.Forms.ListBox
+    Friend WithEvents BlacklistLbl As System.Windows.Forms.Label
+    Friend WithEvents PatternLbl As System.Windows.Forms.Label
+    Friend WithEvents WhitelistLbl As System.Windows.Forms.Label
+    Friend WithEvents DownButton As System.Windows.Forms.PictureBox
+    Friend WithEvents SaveMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ExitMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents InputPanelForm As Microsoft.WindowsCE.Forms.InputPanel
+    Friend WithEvents ScheduledPanel As System.Windows.Forms.Panel
+    Friend WithEvents PMPic As System.Windows.Forms.PictureBox
+    Friend WithEvents AMPic As System.Windows.Forms.PictureBox
+    Friend WithEvents StartLbl As System.Windows.Forms.Label
+    Friend WithEvents StartMinutePic As System.Windows.Forms.PictureBox
+    Friend WithEvents EndLbl As System.Windows.Forms.Label
+    Friend WithEvents EndHourPic As System.Windows.Forms.PictureBox
+    Friend WithEvents EndMinutePic As System.Windows.Forms.PictureBox
+    Friend WithEvents StartHourPic As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgUpDown As System.Windows.Forms.ImageList
+End Class
