@@ -1,0 +1,162 @@
+' Stand-in for the phone: the OpenNETCF types the two programs call (SIM phonebook, process list,
+' TAPI). The radio and operator are the phone's state in HKEY_CURRENT_USER\System\State; the SIM
+' phonebook is the file named by the environment variable PHONE_SIM_CONTACTS.
+Imports Microsoft.Win32
+Imports Microsoft.WindowsMobile.Status
+
+Namespace OpenNETCF.Phone.Sim
+
+    Public Class Sim
+        Public ReadOnly Phonebook As New Phonebook
+    End Class
+
+    ''' <summary>One entry a line, "Name|Number". No file, no entries.</summary>
+    Public Class Phonebook
+        Inherits List(Of PhonebookEntry)
+
+        Public Sub New()
+            Dim file As String = Environment.GetEnvironmentVariable("PHONE_SIM_CONTACTS")
+            If String.IsNullOrEmpty(file) OrElse Not IO.File.Exists(file) Then Return
+            For Each line As String In IO.File.ReadAllLines(file)
+                Dim fields As String() = line.Split("|"c)
+                If fields.Length > 1 Then Add(New PhonebookEntry With {.Text = fields(0).Trim, .Address = fields(1).Trim})
+            Next
+        End Sub
+    End Class
+
+    Public Class PhonebookEntry
+        Public Text As String
+        Public Address As String
+    End Class
+
+End Namespace
+
+Namespace OpenNETCF.ToolHelp
+
+    ''' <summary>
+    ''' The processes running on this machine. ExeFile is the process name with ".exe", as on the
+    ''' phone; Mono names a program it runs after its assembly, e.g. "Blacklist Setting".
+    ''' </summary>
+    Public Class ProcessEntry
+        Public ExeFile As String
+
+        Public Shared Function GetProcesses() As ProcessEntry()
+            Return Process.GetProcesses().Select(Function(running) New ProcessEntry With {.ExeFile = running.ProcessName & ".exe"}).ToArray
+        End Function
+    End Class
+
+End Namespace
+
+Namespace OpenNETCF.Tapi
+
+    Public Enum LINEMEDIAMODE
+        LINEMEDIAMODE_INTERACTIVEVOICE = &H4
+        DATAMODEM = &H10
+    End Enum
+
+    Public Enum LINECALLPRIVILEGE
+        LINECALLPRIVILEGE_MONITOR = &H2
+        OWNER = &H4
+    End Enum
+
+    Public Class Tapi
+        Public hLineApp As IntPtr
+
+        ''' <summary>
+        ''' Starts TAPI. The phone's own registry keys that the programs read are laid down here
+        ''' when missing, as a phone has them.
+        ''' </summary>
+        Public Function Initialize() As Integer
+            LayDown("HKEY_LOCAL_MACHINE\MUI", "SysLang", 1033)
+            LayDown("HKEY_CURRENT_USER\ControlPanel\Sounds\RingTone0", "Script", "apw3r")
+            LayDown("HKEY_CURRENT_USER\ControlPanel\Phone", "CallIDMatch", 8)
+            LayDown("HKEY_CURRENT_USER\System\State\Phone", "Missed Call Count", 0)
+            hLineApp = New IntPtr(1)
+            Return 1
+        End Function
+
+        Private Shared Sub LayDown(ByVal key As String, ByVal name As String, ByVal value As Object)
+            If Registry.GetValue(key, name, Nothing) Is Nothing Then Registry.SetValue(key, name, value)
+        End Sub
+
+        Public Sub Shutdown()
+            hLineApp = IntPtr.Zero
+        End Sub
+
+        Public Function NegotiateVersion(ByVal deviceId As Integer) As Integer
+            Return &H20000
+        End Function
+
+        Public Function CreateLine(ByVal deviceId As Integer, ByVal mode As LINEMEDIAMODE, ByVal privilege As LINECALLPRIVILEGE) As Line
+            Return New Line With {.hLine = New IntPtr(deviceId + 1)}
+        End Function
+    End Class
+
+    Public Class Line
+        Implements IDisposable
+
+        Public hLine As IntPtr
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            hLine = IntPtr.Zero
+        End Sub
+    End Class
+
+    ''' <summary>A buffer whose first four bytes hold its total size once stored.</summary>
+    Public Class LINEDEVCAPS
+        Public ReadOnly Data As Byte()
+
+        Public Sub New(ByVal size As Integer)
+            Data = New Byte(size - 1) {}
+        End Sub
+
+        Public Sub Store()
+            BitConverter.GetBytes(Data.Length).CopyTo(Data, 0)
+        End Sub
+    End Class
+
+    Public Class NativeTapi
+        ''' <summary>Fills the needed and used sizes of the capabilities buffer.</summary>
+        Public Shared Function lineGetDevCaps(ByVal hLineApp As IntPtr, ByVal deviceId As Integer, ByVal apiVersion As Integer, ByVal extVersion As Integer, ByVal data As Byte()) As Integer
+            BitConverter.GetBytes(12).CopyTo(data, 4)
+            BitConverter.GetBytes(12).CopyTo(data, 8)
+            Return 0
+        End Function
+    End Class
+
+    ''' <summary>The operator's long name, UTF-16 at byte 16 of a buffer of SizeOf bytes.</summary>
+    Public Class LINEOPERATOR
+        Public LongName As String = ""
+
+        Public ReadOnly Property SizeOf() As Integer
+            Get
+                Return 16 + 64
+            End Get
+        End Property
+    End Class
+
+    Public Class ByteCopy
+        Public Shared Sub ByteArrayToStruct(ByVal data As Byte(), ByVal [operator] As LINEOPERATOR)
+            [operator].LongName = Text.Encoding.Unicode.GetString(data, 16, 64).Split(ChrW(0))(0)
+        End Sub
+    End Class
+
+    Public Class CellTSP
+        Public Shared Function lineGetCurrentOperator(ByVal hLine As IntPtr, ByVal data As Byte()) As Integer
+            Dim name As Byte() = Text.Encoding.Unicode.GetBytes(SystemState.PhoneOperatorName)
+            Array.Copy(name, 0, data, 16, Math.Min(name.Length, 62))
+            Return 0
+        End Function
+
+        ''' <summary>State 4 (no transmit, no receive) turns the radio off, 5 (full) on.</summary>
+        Public Shared Function lineSetEquipmentState(ByVal hLine As IntPtr, ByVal state As Integer) As Integer
+            If state = 4 Or state = 5 Then Registry.SetValue("HKEY_CURRENT_USER\System\State", "PhoneRadioOff", If(state = 4, 1, 0))
+            Return 0
+        End Function
+
+        Public Shared Function lineRegister(ByVal hLine As IntPtr, ByVal mode As Integer, ByVal operatorName As String, ByVal format As Integer) As Integer
+            Return 0
+        End Function
+    End Class
+
+End Namespace
