@@ -54,7 +54,7 @@ Friend Class ImsiNum
             Dim liLine As OpenNETCF.Tapi.Line
             liLine = tapiObj.CreateLine(0, OpenNETCF.Tapi.LINEMEDIAMODE.LINEMEDIAMODE_INTERACTIVEVOICE, OpenNETCF.Tapi.LINECALLPRIVILEGE.LINECALLPRIVILEGE_MONITOR)
 
-            gi = Blacklist.ImsiNum.GetGeneralInfo(liLine)
+            gi = ImsiNum.GetGeneralInfo(liLine)
             result = gi.SubscriberNumber
             liLine.Dispose()
             tapiObj.Shutdown()
