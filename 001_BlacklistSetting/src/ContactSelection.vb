@@ -18,6 +18,28 @@ Public Class ContactSelection
     Dim WhiteGreen As String = ""
     Dim BlackRed As String = ""
 
+    ''' <summary>
+    ''' The head of NLED_SETTINGS_INFO: LED 1 is the vibrator, OffOnBlink 1 on and 0 off.
+    ''' </summary>
+    Private Structure NLED_SETTINGS_INFO
+        Public LedNum As Integer
+        Public OffOnBlink As Integer
+    End Structure
+    Private Declare Function NLedSetDevice Lib "coredll.dll" (ByVal nDeviceId As Integer, ByRef pInput As NLED_SETTINGS_INFO) As Boolean
+
+    ''' <summary>
+    ''' A short pulse of the vibrator as feedback for Insert.
+    ''' </summary>
+    Private Sub VibFeed()
+        Dim Led As New NLED_SETTINGS_INFO
+        Led.LedNum = 1
+        Led.OffOnBlink = 1
+        NLedSetDevice(2, Led)
+        Threading.Thread.Sleep(100)
+        Led.OffOnBlink = 0
+        NLedSetDevice(2, Led)
+    End Sub
+
 
     ''' <summary>
     ''' Cancelling leaves both lists as they were; only the checkbox ticks on this form are left

@@ -128,7 +128,7 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
         Registry.SetValue(_SubKeySetting, "Icon3d", Icon3d)
         Registry.SetValue(_SubKeySetting, "Area Code", AreaCodeTxt.Text)
         Registry.SetValue(_SubKeySetting, "Block Unknown", BlockUnknown)
-        Registry.SetValue(_SubKeyApplication, "First RUN", False) ' Key First Run
+        Registry.SetValue(_SubKeyApplication, "First Run", False) ' Key First Run
         Registry.SetValue(_SubkeysDays, "WeekEnd", WeekEnd) 'Key WeekEnd
         Registry.SetValue(_SubkeysDays, "WorkingWeek", WorkingWeek) ' Key Working Week
         Registry.SetValue(_SubkeysDays, "AllDays", AllDays) ' Key  All Days
@@ -147,9 +147,9 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
                 Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Whitelist", True).DeleteValue("Number " & i.ToString) 'Delete before save
             Next
         End If
-        If Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Patterns").ValueCount <> 0 Then
-            For i = 0 To Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Patterns").ValueCount - 1 'Delete numbers in Register If Save Numbers new
-                Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Patterns", True).DeleteValue("Number " & i.ToString) 'Delete before save
+        If Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Pattern").ValueCount <> 0 Then
+            For i = 0 To Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Pattern").ValueCount - 1 'Delete numbers in Register If Save Numbers new
+                Registry.LocalMachine.OpenSubKey("Software\Blacklist\" & ImsiNumber & "\Pattern", True).DeleteValue("Number " & i.ToString) 'Delete before save
             Next
         End If
         ' Names are zero-based and follow the list box order: item 0 is saved as "Number 0".

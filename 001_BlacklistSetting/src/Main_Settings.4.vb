@@ -387,7 +387,7 @@ Partial Public Class Main_Settings
                     MuiIndex = 2
                 Case "3082"
                     MuiIndex = 3
-                Case "1043"
+                Case "1031"
                     MuiIndex = 4
                 Case "1036"
                     MuiIndex = 5
