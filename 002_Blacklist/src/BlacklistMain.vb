@@ -96,6 +96,14 @@ Public Class BlacklistMain
     Private Const KEYEVENTF_KEYUP As Integer = 2
 
     ''' <summary>
+    ''' Presses and releases the key, as the phone's hardware key would.
+    ''' </summary>
+    Private Sub SendKey(ByVal Key As Keys)
+        keybd_event(CByte(Key), 0, KEYEVENTF_KEYPRESS, 0)
+        keybd_event(CByte(Key), 0, KEYEVENTF_KEYUP, 0)
+    End Sub
+
+    ''' <summary>
     ''' Returns the first root entry that has attribute 256 (FileAttributes.Temporary), which
     ''' Windows CE sets on storage card folders. Returns Nothing when there is none.
     ''' </summary>
@@ -114,6 +122,8 @@ Public Class BlacklistMain
 
     Private Sub Blacklist_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         On Error Resume Next
+        ' Application.Exit raises Closing again; unhooked first, the second call does not come back here.
+        RemoveHandler Me.Closing, AddressOf Blacklist_Closing
         Application.Exit()
     End Sub
 
@@ -191,6 +201,9 @@ Public Class BlacklistMain
         Dim _ShowRingSetList As Boolean = True
         On Error Resume Next
         NotifyIcn.Visible = False
+        _BlackListItems = ""
+        _WhiteListItems = ""
+        _PatternListItems = ""
 
         _ImsiNumber = ImsiNum.GetIMSINumber
         _SubKeyApplication = Registry.LocalMachine.ToString & "\SOFTWARE\Blacklist"
@@ -271,7 +284,7 @@ Public Class BlacklistMain
         ' the radio switched on first if it is off, and this process exits.
         If Registry.GetValue(_SubKeyApplication, "First Run", "True") Then
 
-            Dim p As New ProcessStartInfo("\windows\blacklist setting.exe", "")
+            Dim p As New ProcessStartInfo("\windows\Blacklist Setting.exe", "")
             If SystemState.PhoneRadioOff = True Then
                 PhoneControl(True)
             End If
@@ -350,7 +363,7 @@ Public Class BlacklistMain
 
         End If
 
-        If Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Blacklist").OpenSubKey(_ImsiNumber).OpenSubKey("Patterns").ValueCount > 0 Then
+        If Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Blacklist").OpenSubKey(_ImsiNumber).OpenSubKey("Pattern").ValueCount > 0 Then
 
             For _CounterBuffer = 0 To Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Blacklist").OpenSubKey(_ImsiNumber).OpenSubKey("Pattern").ValueCount - 1
 
@@ -466,7 +479,8 @@ Public Class BlacklistMain
         Dim _ArrayBuffer As String() = _ItemArray.Split("|")
         Dim _BufferString As String = Nothing
 
-        For _CounterBuffer = 0 To _ArrayBuffer.Count - 1
+        ' Element 0 of the joined list is always empty, so the codes start at 1.
+        For _CounterBuffer = 1 To _ArrayBuffer.Count - 1
 
             _BufferString = Microsoft.VisualBasic.Left(IncomingPhone, _ArrayBuffer(_CounterBuffer).Length)
 
@@ -615,7 +629,7 @@ Public Class BlacklistMain
             ' one of them is evaluated.
             If _WeekEnd = True Then
 
-                If Now.DayOfWeek = (DayOfWeek.Saturday) Or Now.Day = 5 Then
+                If Now.DayOfWeek = (DayOfWeek.Saturday) Or Now.DayOfWeek = (DayOfWeek.Sunday) Then
 
                     ' The AM window is tried first, and the PM window only if the AM window does
                     ' not match.
@@ -633,8 +647,8 @@ Public Class BlacklistMain
 
                 If _WorkingWeek = True Then
 
-                    ' WorkingWeek here excludes Friday and Saturday.
-                    If Now.DayOfWeek <> (DayOfWeek.Friday) And Now.DayOfWeek <> (DayOfWeek.Saturday) Then
+                    ' WorkingWeek excludes Saturday and Sunday.
+                    If Now.DayOfWeek <> (DayOfWeek.Saturday) And Now.DayOfWeek <> (DayOfWeek.Sunday) Then
 
                         _CurrentDayLock = TimeControl(_AmTime(0) & _AmTime(1), _AmTime(2) & _AmTime(3))
 
