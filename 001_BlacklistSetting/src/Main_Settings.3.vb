@@ -104,7 +104,7 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
             Registry.LocalMachine.OpenSubKey("software", True).OpenSubKey("Blacklist", True).CreateSubKey(ImsiNumber)
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Setting")
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Days")
-            Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Patterns")
+            Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Pattern")
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("WhiteList")
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("BlackList")
         End If

@@ -87,7 +87,7 @@ Partial Public Class Main_Settings
             Registry.LocalMachine.OpenSubKey("software", True).OpenSubKey("Blacklist", True).CreateSubKey(ImsiNumber)
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Setting")
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Days")
-            Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Patterns")
+            Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Pattern")
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("WhiteList")
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("BlackList")
             Registry.LocalMachine.OpenSubKey("software", True).OpenSubKey("Blacklist", True).CreateSubKey("Status")

@@ -275,7 +275,7 @@ Public Class BlacklistMain
                 Registry.LocalMachine.OpenSubKey("SOFTWARE", True).OpenSubKey("Blacklist", True).CreateSubKey(_ImsiNumber)
                 Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Blacklist", True).OpenSubKey(_ImsiNumber, True).CreateSubKey("Setting")
                 Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Blacklist", True).OpenSubKey(_ImsiNumber, True).CreateSubKey("Days")
-                Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Blacklist", True).OpenSubKey(_ImsiNumber, True).CreateSubKey("Patterns")
+                Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Blacklist", True).OpenSubKey(_ImsiNumber, True).CreateSubKey("Pattern")
                 Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Blacklist", True).OpenSubKey(_ImsiNumber, True).CreateSubKey("WhiteList")
                 Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Blacklist", True).OpenSubKey(_ImsiNumber, True).CreateSubKey("BlackList")
         End Select
