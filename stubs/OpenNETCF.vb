@@ -34,14 +34,24 @@ End Namespace
 Namespace OpenNETCF.ToolHelp
 
     ''' <summary>
-    ''' The processes running on this machine. ExeFile is the process name with ".exe", as on the
-    ''' phone; Mono names a program it runs after its assembly, e.g. "Blacklist Setting".
+    ''' The processes running on this machine. ExeFile is the program file's name: for a program
+    ''' that Mono runs, the .exe on its command line; otherwise the process name with ".exe".
     ''' </summary>
     Public Class ProcessEntry
         Public ExeFile As String
 
         Public Shared Function GetProcesses() As ProcessEntry()
-            Return Process.GetProcesses().Select(Function(running) New ProcessEntry With {.ExeFile = running.ProcessName & ".exe"}).ToArray
+            Return Process.GetProcesses().Select(Function(running) New ProcessEntry With {.ExeFile = ExeOf(running)}).ToArray
+        End Function
+
+        Private Shared Function ExeOf(ByVal running As Process) As String
+            Try
+                For Each argument As String In IO.File.ReadAllText("/proc/" & running.Id & "/cmdline").Split(ChrW(0))
+                    If argument.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Return argument.Split("/"c, "\"c).Last
+                Next
+            Catch
+            End Try
+            Return running.ProcessName & ".exe"
         End Function
     End Class
 
@@ -67,16 +77,19 @@ Namespace OpenNETCF.Tapi
         ''' when missing, as a phone has them.
         ''' </summary>
         Public Function Initialize() As Integer
-            LayDown("HKEY_LOCAL_MACHINE\MUI", "SysLang", 1033)
-            LayDown("HKEY_CURRENT_USER\ControlPanel\Sounds\RingTone0", "Script", "apw3r")
-            LayDown("HKEY_CURRENT_USER\ControlPanel\Phone", "CallIDMatch", 8)
-            LayDown("HKEY_CURRENT_USER\System\State\Phone", "Missed Call Count", 0)
+            LayDown(Registry.LocalMachine, "MUI", "SysLang", 1033)
+            LayDown(Registry.CurrentUser, "ControlPanel\Sounds\RingTone0", "Script", "apw3r")
+            LayDown(Registry.CurrentUser, "ControlPanel\Phone", "CallIDMatch", 8)
+            LayDown(Registry.CurrentUser, "System\State\Phone", "Missed Call Count", 0)
             hLineApp = New IntPtr(1)
             Return 1
         End Function
 
-        Private Shared Sub LayDown(ByVal key As String, ByVal name As String, ByVal value As Object)
-            If Registry.GetValue(key, name, Nothing) Is Nothing Then Registry.SetValue(key, name, value)
+        ''' <summary>Opened and closed here: Mono would keep an open key's values from other processes.</summary>
+        Private Shared Sub LayDown(ByVal hive As RegistryKey, ByVal key As String, ByVal name As String, ByVal value As Object)
+            Using phone As RegistryKey = hive.CreateSubKey(key)
+                If phone.GetValue(name) Is Nothing Then phone.SetValue(name, value)
+            End Using
         End Sub
 
         Public Sub Shutdown()
@@ -150,7 +163,10 @@ Namespace OpenNETCF.Tapi
 
         ''' <summary>State 4 (no transmit, no receive) turns the radio off, 5 (full) on.</summary>
         Public Shared Function lineSetEquipmentState(ByVal hLine As IntPtr, ByVal state As Integer) As Integer
-            If state = 4 Or state = 5 Then Registry.SetValue("HKEY_CURRENT_USER\System\State", "PhoneRadioOff", If(state = 4, 1, 0))
+            If state <> 4 And state <> 5 Then Return 0
+            Using phone As RegistryKey = Registry.CurrentUser.CreateSubKey("System\State")
+                phone.SetValue("PhoneRadioOff", If(state = 4, 1, 0))
+            End Using
             Return 0
         End Function
 
