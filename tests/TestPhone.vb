@@ -22,7 +22,7 @@ Public Module TestPhone
         Environment.SetEnvironmentVariable("PHONE_IMEI", Imei)
         Environment.SetEnvironmentVariable("PHONE_IMSI", Imsi)
         IO.File.WriteAllText(IO.Path.Combine(dir, "contacts"), "Mario|Rossi|+393471234567|||||||" & vbLf & "Anna|Bianchi|3339876543|||||||" & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(dir, "sim"), "Luca|+393401112223" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(dir, "sim"), "Ufficio|021234567" & vbLf & "Luca|+393401112223" & vbLf)
         Environment.SetEnvironmentVariable("PHONE_CONTACTS", IO.Path.Combine(dir, "contacts"))
         Environment.SetEnvironmentVariable("PHONE_SIM_CONTACTS", IO.Path.Combine(dir, "sim"))
         IO.File.WriteAllText(IO.Path.Combine(dir, "browser"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & dir & "/opened""" & vbLf)
@@ -55,7 +55,7 @@ Public Module TestPhone
 
     ''' <summary>
     ''' Runs the test on a thread of its own, so that it gets its own default form instances and
-    ''' message queue, and rethrows what failed there.
+    ''' message queue, closes the windows it left and rethrows what failed there.
     ''' </summary>
     Public Sub OnOwnThread(ByVal test As Action)
         Dim failure As Exception = Nothing
@@ -64,6 +64,10 @@ Public Module TestPhone
                                          test()
                                      Catch ex As Exception
                                          failure = ex
+                                     Finally
+                                         For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
+                                             If Not open.InvokeRequired Then open.Dispose()
+                                         Next
                                      End Try
                                  End Sub)
         runner.SetApartmentState(ApartmentState.STA)
