@@ -327,6 +327,9 @@ Public Class ContactSelection
         nameProperty.SetValue(MySimPhoneBook, "FirstName")
         For x = 0 To MySimPhoneBook.Count - 1
             Application.DoEvents()
+            ' An error left from before this entry (the sort call above, or the previous row) is
+            ' not this entry's.
+            Err.Clear()
             ' Text is the stored name and Address the stored number of the SIM entry.
             _CeName = MySimPhoneBook(x).Text
             _CePhone = MySimPhoneBook(x).Address                             ' Once I have attributed number and name to substring
