@@ -132,7 +132,7 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
         Registry.SetValue(_SubkeysDays, "WeekEnd", WeekEnd) 'Key WeekEnd
         Registry.SetValue(_SubkeysDays, "WorkingWeek", WorkingWeek) ' Key Working Week
         Registry.SetValue(_SubkeysDays, "AllDays", AllDays) ' Key  All Days
-        Registry.SetValue(_SubKeyApplication, "Language", _muiControl, RegistryValueKind.String) 'Key Language
+        Registry.SetValue(_SubKeyApplication, "Language", CStr(_muiControl), RegistryValueKind.String) 'Key Language
         ' Old entries are removed first so that a shorter new list leaves no stale trailing
         ' numbers. This assumes stored names run "Number 0" to "Number n-1", as the writing loops
         ' below produce.
