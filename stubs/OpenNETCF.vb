@@ -15,10 +15,7 @@ Namespace OpenNETCF.Phone.Sim
         Inherits List(Of PhonebookEntry)
 
         Public Sub New()
-            Dim file As String = Environment.GetEnvironmentVariable("PHONE_SIM_CONTACTS")
-            If String.IsNullOrEmpty(file) OrElse Not IO.File.Exists(file) Then Return
-            For Each line As String In IO.File.ReadAllLines(file)
-                Dim fields As String() = line.Split("|"c)
+            For Each fields As String() In PhoneFile.Records("PHONE_SIM_CONTACTS")
                 If fields.Length > 1 Then Add(New PhonebookEntry With {.Text = fields(0).Trim, .Address = fields(1).Trim})
             Next
         End Sub

@@ -178,10 +178,8 @@ Namespace Microsoft.WindowsMobile.PocketOutlook
         Inherits List(Of Contact)
 
         Public Sub New()
-            Dim file As String = Environment.GetEnvironmentVariable("PHONE_CONTACTS")
-            If String.IsNullOrEmpty(file) OrElse Not IO.File.Exists(file) Then Return
-            For Each line As String In IO.File.ReadAllLines(file)
-                If line.Trim <> "" Then Add(New Contact(line.Split("|"c)))
+            For Each fields As String() In PhoneFile.Records("PHONE_CONTACTS")
+                Add(New Contact(fields))
             Next
         End Sub
 
@@ -214,3 +212,15 @@ Namespace Microsoft.WindowsMobile.PocketOutlook
     End Class
 
 End Namespace
+
+''' <summary>
+''' The records of the file named by an environment variable: one a line, fields separated by
+''' "|". No file, no records.
+''' </summary>
+Friend Module PhoneFile
+    Function Records(ByVal variable As String) As String()()
+        Dim file As String = Environment.GetEnvironmentVariable(variable)
+        If String.IsNullOrEmpty(file) OrElse Not IO.File.Exists(file) Then Return {}
+        Return IO.File.ReadAllLines(file).Where(Function(line) line.Trim <> "").Select(Function(line) line.Split("|"c)).ToArray
+    End Function
+End Module
