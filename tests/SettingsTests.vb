@@ -147,7 +147,7 @@ Public Class SettingsTests
                     End Sub)
     End Sub
 
-    <Fact(Skip:="Fails in the full run here: the SIM tab's rows, under investigation")>
+    <Fact>
     Public Sub Contacts_ListedColouredAndInserted()
         Registry.SetValue(Profile & "WhiteList", "Number 0", "3339876543")
         Registry.SetValue(Profile & "BlackList", "Number 0", "3401112223")
@@ -224,6 +224,8 @@ Public Class SettingsTests
                         Assert.Equal("Applica", form.ApplyMenuItem.Text)
                         Assert.Equal("Consenti Tutti", form.AllowAllLbl.Text)
                         Assert.Equal("Generale", CType(Field(form, "TitleLblText"), String())(0))
+                        Run(form, "ApplyMenuItem_Click")
+                        Assert.Equal("2", Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Blacklist", "Language", ""))
                     End Sub)
     End Sub
 
