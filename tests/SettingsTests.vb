@@ -296,7 +296,7 @@ Public Class SettingsTests
         Assert.Equal("3471234567", Registry.GetValue(Profile & "BlackList", "Number 0", ""))
     End Sub
 
-    <Fact(Skip:="Mono 6.8's shell execute does not find xdg-open on this machine")>
+    <Fact(Skip:="Mono 6.8's shell execute finds xdg-open, then fails without running it")>
     Public Sub About_LinksGoToTheBrowser()
         Dim opened As String = IO.Path.Combine(Home, "opened")
         OnOwnThread(Sub()
