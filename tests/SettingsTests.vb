@@ -296,22 +296,39 @@ Public Class SettingsTests
         Assert.Equal("3471234567", Registry.GetValue(Profile & "BlackList", "Number 0", ""))
     End Sub
 
-    <Fact(Skip:="Mono 6.8's shell execute finds xdg-open, then fails without running it")>
+    ''' <summary>
+    ''' Mono 6.8 never gets as far as xdg-open (its shell execute gives up right after finding it), but
+    ''' before that it looks for a program named as the address itself, in the working folder and then
+    ''' on PATH: the test puts one there for each link, which writes down that it was run.
+    ''' </summary>
+    <Fact>
     Public Sub About_LinksGoToTheBrowser()
+        Dim shell As String = IO.Path.Combine(Home, "shell")
         Dim opened As String = IO.Path.Combine(Home, "opened")
-        OnOwnThread(Sub()
-                        Dim form As Main_Settings = Started()
-                        For Each link As String In {"LinkSiteLbl_Click", "LinkLabel1_Click"}
-                            IO.File.Delete(opened)
-                            Run(form, link)
-                            Dim waited As Integer = 0
-                            Do Until IO.File.Exists(opened) OrElse waited > 100
-                                Threading.Thread.Sleep(100)
-                                waited += 1
-                            Loop
-                            Assert.StartsWith(If(link = "LinkSiteLbl_Click", "http://www.vendor.example/", "https://www.paypal.com/"), IO.File.ReadAllText(opened))
-                        Next
-                    End Sub)
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", shell & ":" & path)
+        Try
+            OnOwnThread(Sub()
+                            Dim form As Main_Settings = Started()
+                            For Each link As String() In {New String() {"LinkSiteLbl_Click", "http://www.vendor.example/pagine"},
+                                New String() {"LinkLabel1_Click", "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"}}
+                                Dim handler As String = shell & "/" & link(1)
+                                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(handler))
+                                IO.File.WriteAllText(handler, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & opened & """" & vbLf)
+                                Process.Start("chmod", "+x """ & handler & """").WaitForExit()
+                                IO.File.Delete(opened)
+                                Run(form, link(0))
+                                Dim waited As Integer = 0
+                                Do Until IO.File.Exists(opened) OrElse waited > 100
+                                    Threading.Thread.Sleep(100)
+                                    waited += 1
+                                Loop
+                                Assert.EndsWith(link(1).Substring(link(1).IndexOf("//") + 2), IO.File.ReadAllText(opened).Trim())
+                            Next
+                        End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
     End Sub
 
     <Theory>

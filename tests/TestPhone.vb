@@ -6,8 +6,7 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' The phone the tests run on: a registry of their own (MONO_REGISTRY_PATH here, HOME given fresh
-''' by the test command), a SIM, contact files, the programs installed in the phone's \Windows folder and a
-''' browser that writes down the address it is asked to open.
+''' by the test command), a SIM, contact files and the programs installed in the phone's \Windows folder.
 ''' </summary>
 Public Module TestPhone
     Public Const Imsi As String = "222015550001234"
@@ -25,9 +24,6 @@ Public Module TestPhone
         IO.File.WriteAllText(IO.Path.Combine(dir, "sim"), "Ufficio|021234567" & vbLf & "Luca|+393401112223" & vbLf)
         Environment.SetEnvironmentVariable("PHONE_CONTACTS", IO.Path.Combine(dir, "contacts"))
         Environment.SetEnvironmentVariable("PHONE_SIM_CONTACTS", IO.Path.Combine(dir, "sim"))
-        IO.File.WriteAllText(IO.Path.Combine(dir, "browser"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & dir & "/opened""" & vbLf)
-        Process.Start("chmod", "+x """ & IO.Path.Combine(dir, "browser") & """").WaitForExit()
-        Environment.SetEnvironmentVariable("BROWSER", IO.Path.Combine(dir, "browser"))
         IO.Directory.CreateDirectory("/windows")
         For Each file As String In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
             If Not IO.Path.GetFileName(file).StartsWith("Blacklist.Tests") Then IO.File.Copy(file, "/windows/" & IO.Path.GetFileName(file), True)
