@@ -29,19 +29,11 @@ Public Class ScreenerTests
         Return OpenNETCF.ToolHelp.ProcessEntry.GetProcesses().Any(Function(running) running.ExeFile = "Blacklist Setting.exe")
     End Function
 
-    Private Shared Function SettingsStarted() As Boolean
-        For waited As Integer = 0 To 100
-            If SettingsRunning() Then Return True
-            Threading.Thread.Sleep(100)
-        Next
-        Return False
-    End Function
-
     <Fact>
     Public Sub Start_FirstRunHandsOverThenStaysHidden()
         Registry.LocalMachine.OpenSubKey("SOFTWARE\Blacklist", True).DeleteValue("First Run")
         OnOwnThread(Sub() Assert.True(Started().IsDisposed))
-        Assert.True(SettingsStarted())
+        Assert.True(WaitFor(AddressOf SettingsRunning))
         Dispose()
         Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Blacklist", "First Run", "False")
         Registry.SetValue(Profile & "BlackList", "Number 0", "3471234567")
@@ -86,12 +78,11 @@ Public Class ScreenerTests
             Threading.Thread.Sleep(8000)
             SetState("PhoneIncomingCallerNumber", "+393471234567")
             SetState("PhoneIncomingCall", 1)
-            For waited As Integer = 0 To 200
-                SyncLock printed
-                    If printed.ToString.Contains("keybd_event 115 2") Then Exit For
-                End SyncLock
-                Threading.Thread.Sleep(100)
-            Next
+            WaitFor(Function()
+                        SyncLock printed
+                            Return printed.ToString.Contains("keybd_event 115 2")
+                        End SyncLock
+                    End Function, 200)
             SetState("PhoneIncomingCall", 0)
             screener.Kill()
         End Using
@@ -211,7 +202,7 @@ Public Class ScreenerTests
                         Tick(form)
                         Dim window As Form = CType(Field(form.NotifyIcn, "_window"), Form)
                         CType(window.Controls.Find("Setup", True)(0), Button).PerformClick()
-                        Assert.True(SettingsStarted())
+                        Assert.True(WaitFor(AddressOf SettingsRunning))
                         CType(window.Controls.Find("Exit", True)(0), Button).PerformClick()
                         Assert.True(form.IsDisposed)
                     End Sub)

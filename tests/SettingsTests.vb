@@ -318,11 +318,7 @@ Public Class SettingsTests
                                 Process.Start("chmod", "+x """ & handler & """").WaitForExit()
                                 IO.File.Delete(opened)
                                 Run(form, link(0))
-                                Dim waited As Integer = 0
-                                Do Until IO.File.Exists(opened) OrElse waited > 100
-                                    Threading.Thread.Sleep(100)
-                                    waited += 1
-                                Loop
+                                WaitFor(Function() IO.File.Exists(opened))
                                 Assert.EndsWith(link(1).Substring(link(1).IndexOf("//") + 2), IO.File.ReadAllText(opened).Trim())
                             Next
                         End Sub)

@@ -97,6 +97,15 @@ Public Module TestPhone
         target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(target, value)
     End Sub
 
+    ''' <summary>Asks every 100 ms, at most tries + 1 times, until the condition holds; says whether it did.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal tries As Integer = 100) As Boolean
+        For waited As Integer = 0 To tries
+            If condition() Then Return True
+            Thread.Sleep(100)
+        Next
+        Return False
+    End Function
+
     ''' <summary>Runs the action, closing each message box it shows; returns their captions.</summary>
     Public Function Answering(ByVal action As Action) As String
         Dim captions As String = ""
