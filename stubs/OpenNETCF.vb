@@ -31,24 +31,25 @@ End Namespace
 Namespace OpenNETCF.ToolHelp
 
     ''' <summary>
-    ''' The processes running on this machine. ExeFile is the program file's name: for a program
-    ''' that Mono runs, the .exe on its command line; otherwise the process name with ".exe".
+    ''' The phone's programs: the processes that Mono runs from an .exe. ExeFile is the program
+    ''' file's name, the .exe on the process's command line.
     ''' </summary>
     Public Class ProcessEntry
         Public ExeFile As String
 
         Public Shared Function GetProcesses() As ProcessEntry()
-            Return Process.GetProcesses().Select(Function(running) New ProcessEntry With {.ExeFile = ExeOf(running)}).ToArray
+            Return Diagnostics.Process.GetProcesses().Select(AddressOf ExeOf).Where(Function(exe) exe IsNot Nothing).Select(Function(exe) New ProcessEntry With {.ExeFile = exe}).ToArray
         End Function
 
-        Private Shared Function ExeOf(ByVal running As Process) As String
+        ''' <summary>Nothing for a process that is no program, or that ended while it was read.</summary>
+        Private Shared Function ExeOf(ByVal running As Diagnostics.Process) As String
             Try
                 For Each argument As String In IO.File.ReadAllText("/proc/" & running.Id & "/cmdline").Split(ChrW(0))
                     If argument.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Return argument.Split("/"c, "\"c).Last
                 Next
             Catch
             End Try
-            Return running.ProcessName & ".exe"
+            Return Nothing
         End Function
     End Class
 
