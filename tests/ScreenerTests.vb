@@ -11,7 +11,7 @@ Public Class ScreenerTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Process.Start("pkill", "-f ""Blacklist Setting.exe""").WaitForExit()
+        Diagnostics.Process.Start("pkill", "-f ""Blacklist Setting.exe""").WaitForExit()
     End Sub
 
     ''' <summary>The form as the program starts it: the default instance, loaded.</summary>
@@ -68,7 +68,7 @@ Public Class ScreenerTests
         Dim info As New ProcessStartInfo("mono", "Blacklist.exe") With {.WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False, .RedirectStandardError = True}
         info.EnvironmentVariables("HOME") = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         Dim printed As New Text.StringBuilder
-        Using screener As Process = Process.Start(info)
+        Using screener As Diagnostics.Process = Diagnostics.Process.Start(info)
             AddHandler screener.ErrorDataReceived, Sub(sender, e)
                                                        SyncLock printed
                                                            printed.AppendLine(e.Data)

@@ -297,34 +297,26 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
-    ''' Mono 6.8 never gets as far as xdg-open (its shell execute gives up right after finding it), but
-    ''' before that it looks for a program named as the address itself, in the working folder and then
-    ''' on PATH: the test puts one there for each link, which writes down that it was run.
+    ''' The browser is a recorder that writes down the address it got: xdg-open hands an address to
+    ''' the program named by BROWSER when no desktop is running.
     ''' </summary>
     <Fact>
     Public Sub About_LinksGoToTheBrowser()
-        Dim shell As String = IO.Path.Combine(Home, "shell")
+        Dim browser As String = IO.Path.Combine(Home, "browser")
         Dim opened As String = IO.Path.Combine(Home, "opened")
-        Dim path As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", shell & ":" & path)
-        Try
-            OnOwnThread(Sub()
-                            Dim form As Main_Settings = Started()
-                            For Each link As String() In {New String() {"LinkSiteLbl_Click", "http://www.vendor.example/pagine"},
-                                New String() {"LinkLabel1_Click", "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"}}
-                                Dim handler As String = shell & "/" & link(1)
-                                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(handler))
-                                IO.File.WriteAllText(handler, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & opened & """" & vbLf)
-                                Process.Start("chmod", "+x """ & handler & """").WaitForExit()
-                                IO.File.Delete(opened)
-                                Run(form, link(0))
-                                WaitFor(Function() IO.File.Exists(opened))
-                                Assert.EndsWith(link(1).Substring(link(1).IndexOf("//") + 2), IO.File.ReadAllText(opened).Trim())
-                            Next
-                        End Sub)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", path)
-        End Try
+        IO.File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & opened & """" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        OnOwnThread(Sub()
+                        Dim form As Main_Settings = Started()
+                        For Each link As String() In {New String() {"LinkSiteLbl_Click", "http://www.vendor.example/pagine"},
+                            New String() {"LinkLabel1_Click", "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"}}
+                            IO.File.Delete(opened)
+                            Run(form, link(0))
+                            Assert.True(WaitFor(Function() IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened) <> ""))
+                            Assert.Equal(link(1), IO.File.ReadAllText(opened).Trim())
+                        Next
+                    End Sub)
     End Sub
 
     <Theory>
