@@ -8,12 +8,13 @@ Imports Microsoft.Win32
 Namespace Microsoft.WindowsMobile.Status
 
     ''' <summary>
-    ''' Each property is the value of the same name under HKEY_CURRENT_USER\System\State. The key
-    ''' is opened and closed on every read, so a value written by another process is seen.
+    ''' Each property is the value of the same name under HKEY_CURRENT_USER\System\State, read
+    ''' after the registry is brought up to date with what other processes wrote (LiveRegistry).
     ''' </summary>
     Public NotInheritable Class SystemState
 
         Private Shared Function Read(ByVal name As String, ByVal missing As Object) As Object
+            LiveRegistry.Refresh()
             Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State")
                 If key Is Nothing Then Return missing
                 Return key.GetValue(name, missing)

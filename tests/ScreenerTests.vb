@@ -59,8 +59,12 @@ Public Class ScreenerTests
         OnOwnThread(Sub() Assert.Contains("value='" & label & "'", Started().NotifyIcn.Text))
     End Sub
 
+    ''' <summary>
+    ''' The screener as its own process, rung from this one: each call from a blacklisted number is
+    ''' ended, and a number that Apply writes with Update Config is screened without a restart.
+    ''' </summary>
     <Fact>
-    Public Sub Screening_BlacklistedCallGetsTheEndKey()
+    Public Sub Screening_RunningScreenerEndsEachCallAndReloads()
         Registry.SetValue(Profile & "Setting", "Allow All", "True")
         Registry.SetValue(Profile & "Setting", "Block Blacklist", "True")
         Registry.SetValue(Profile & "BlackList", "Number 0", "3471234567")
@@ -68,6 +72,21 @@ Public Class ScreenerTests
         Dim info As New ProcessStartInfo("mono", "Blacklist.exe") With {.WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False, .RedirectStandardError = True}
         info.EnvironmentVariables("HOME") = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         Dim printed As New Text.StringBuilder
+        Dim ended As Func(Of String, Boolean) = Function(number)
+                                                     SyncLock printed
+                                                         printed.Clear()
+                                                     End SyncLock
+                                                     SetState("PhoneIncomingCallerNumber", number)
+                                                     SetState("PhoneIncomingCall", 1)
+                                                     Dim endKey As Boolean = WaitFor(Function()
+                                                                                         SyncLock printed
+                                                                                             Return printed.ToString.Contains("keybd_event 115 0" & Environment.NewLine & "keybd_event 115 2")
+                                                                                         End SyncLock
+                                                                                     End Function, 200)
+                                                     SetState("PhoneIncomingCall", 0)
+                                                     Threading.Thread.Sleep(1000)
+                                                     Return endKey
+                                                 End Function
         Using screener As Diagnostics.Process = Diagnostics.Process.Start(info)
             AddHandler screener.ErrorDataReceived, Sub(sender, e)
                                                        SyncLock printed
@@ -76,17 +95,17 @@ Public Class ScreenerTests
                                                    End Sub
             screener.BeginErrorReadLine()
             Threading.Thread.Sleep(8000)
-            SetState("PhoneIncomingCallerNumber", "+393471234567")
-            SetState("PhoneIncomingCall", 1)
-            WaitFor(Function()
-                        SyncLock printed
-                            Return printed.ToString.Contains("keybd_event 115 2")
-                        End SyncLock
-                    End Function, 200)
-            SetState("PhoneIncomingCall", 0)
-            screener.Kill()
+            Try
+                Assert.True(ended("+393471234567"))
+                Assert.True(ended("+393471234567"))
+                Registry.SetValue(Profile & "BlackList", "Number 1", "3335550000")
+                Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Blacklist", "Update Config", 1)
+                Flush("SOFTWARE\Blacklist\" & Imsi & "\BlackList", "SOFTWARE\Blacklist")
+                Assert.True(ended("+393335550000"))
+            Finally
+                screener.Kill()
+            End Try
         End Using
-        Assert.Contains("keybd_event 115 0" & Environment.NewLine & "keybd_event 115 2", printed.ToString)
     End Sub
 
     ''' <summary>
