@@ -19,7 +19,6 @@ Friend Module LiveRegistry
 
     ''' <summary>Reads again each key that another process has written since it was read here.</summary>
     Sub Refresh()
-        If Handler Is Nothing Then Return
         SyncLock Handler
             Dim written As New Dictionary(Of Object, Date)
             For Each key As Object In CType(Member("dir_to_handler").GetValue(Nothing), Collections.Hashtable).Values
