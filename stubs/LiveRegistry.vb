@@ -11,27 +11,27 @@ Imports System.Reflection
 
 Friend Module LiveRegistry
     Private ReadOnly Handler As Type = GetType(Object).Assembly.GetType("Microsoft.Win32.KeyHandler")
+    Private ReadOnly HandlerTable As FieldInfo = Handler.GetField("dir_to_handler", BindingFlags.NonPublic Or BindingFlags.Static)
+    Private ReadOnly HandlerFile As FieldInfo = Handler.GetField("file", BindingFlags.NonPublic Or BindingFlags.Instance)
+    Private ReadOnly HandlerDirty As FieldInfo = Handler.GetField("dirty", BindingFlags.NonPublic Or BindingFlags.Instance)
+    Private ReadOnly HandlerLoad As MethodInfo = Handler.GetMethod("Load", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
     Private ReadOnly Loaded As New Dictionary(Of Object, Date)
-
-    Private Function Member(ByVal name As String) As FieldInfo
-        Return Handler.GetField(name, BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance)
-    End Function
 
     ''' <summary>Reads again each key that another process has written since it was read here.</summary>
     Sub Refresh()
         SyncLock Handler
             Dim written As New Dictionary(Of Object, Date)
-            For Each key As Object In CType(Member("dir_to_handler").GetValue(Nothing), Collections.Hashtable).Values
-                Dim file As New IO.FileInfo(CStr(Member("file").GetValue(key)))
-                If CBool(Member("dirty").GetValue(key)) OrElse Not file.Exists Then Continue For
-                If Not Loaded.ContainsKey(key) OrElse Loaded(key) <> file.LastWriteTimeUtc Then written(key) = file.LastWriteTimeUtc
+            For Each key As Object In CType(HandlerTable.GetValue(Nothing), Collections.Hashtable).Values
+                Dim values As New IO.FileInfo(CStr(HandlerFile.GetValue(key)))
+                If CBool(HandlerDirty.GetValue(key)) OrElse Not values.Exists Then Continue For
+                If Not Loaded.ContainsKey(key) OrElse Loaded(key) <> values.LastWriteTimeUtc Then written(key) = values.LastWriteTimeUtc
             Next
             ' A program saves the keys it changed within milliseconds of each other, and a file is
             ' empty while it is written: they are read together once the last has been still a while.
             If written.Values.Any(Function(time) Date.UtcNow - time < TimeSpan.FromMilliseconds(100)) Then Return
             For Each key As Object In written.Keys
                 Loaded(key) = written(key)
-                Handler.GetMethod("Load", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(key, Nothing)
+                HandlerLoad.Invoke(key, Nothing)
             Next
         End SyncLock
     End Sub
