@@ -184,6 +184,7 @@ Public Class ScreenerTests
 
     <Fact>
     Public Sub RingTone_AlternateWhileScreeningOriginalOtherwise()
+        Registry.SetValue("HKEY_CURRENT_USER\ControlPanel\Sounds\RingTone0", "Script", "m1w2")
         OnOwnThread(Sub()
                         Dim form As Screener = Started()
                         Tick(form)
@@ -191,7 +192,7 @@ Public Class ScreenerTests
                         Registry.SetValue(Profile & "Setting", "Allow All", "True")
                         Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Blacklist", "Update Config", 1)
                         Tick(form)
-                        Assert.Equal("apw3r", Registry.GetValue("HKEY_CURRENT_USER\ControlPanel\Sounds\RingTone0", "Script", ""))
+                        Assert.Equal("m1w2", Registry.GetValue("HKEY_CURRENT_USER\ControlPanel\Sounds\RingTone0", "Script", ""))
                         Assert.Equal(0, Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Blacklist", "Ring Default", 1))
                     End Sub)
     End Sub

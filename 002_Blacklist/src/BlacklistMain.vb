@@ -237,7 +237,7 @@ Public Class BlacklistMain
         ' Exit menu resets it to 0.
         If Not _RingDefault Then 'original ring value solo alla prima iterazione
 
-            _RingScriptOriginal = Registry.CurrentUser.OpenSubKey("ControlPanel", True).OpenSubKey("Sounds", True).GetValue("RingTone0", "apw3r")
+            _RingScriptOriginal = Registry.CurrentUser.OpenSubKey("ControlPanel", True).OpenSubKey("Sounds", True).OpenSubKey("RingTone0").GetValue("Script", "apw3r")
             Registry.SetValue(_SubKeyApplication, "RingTone0", _RingScriptOriginal, RegistryValueKind.String)
 
             Registry.SetValue(_SubKeyApplication, "Ring Default", "1", RegistryValueKind.DWord)
