@@ -115,6 +115,8 @@ Public Class ScreenerTests
     ''' </summary>
     <Theory>
     <InlineData("_AllowVip _BlockAll", "+393471234567", "Mario", "False")>
+    <InlineData("_AllowVip _BlockAnonymous", "", "", "True")>
+    <InlineData("_BlockList", "", "", "False")>
     <InlineData("_BlockAnonymous", "", "", "True")>
     <InlineData("_BlockUnknown", "0212345", "", "True")>
     <InlineData("_BlockUnknown", "0212345", "Mario", "False")>

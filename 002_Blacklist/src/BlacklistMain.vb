@@ -408,8 +408,8 @@ Public Class BlacklistMain
     ''' <summary>
     ''' Only the last _MatchLength digits are compared, and an entry matches if it contains them.
     ''' For "+393471234567" with a length of 8 the key is "71234567", which is found in
-    ''' "3471234567". A shorter number is compared whole. An empty number matches every entry, since
-    ''' any string contains the empty string.
+    ''' "3471234567". A shorter number is compared whole. An empty number, a hidden caller, is on no
+    ''' list: any string contains the empty string, so it is not compared.
     ''' </summary>
     Private Function ControlVip(ByVal IncomingPhone As String) As Boolean
 
@@ -418,6 +418,7 @@ Public Class BlacklistMain
         Dim _ItemArray As String = _WhiteListItems
         _ArrayBuffer = _ItemArray.Split("|")
         IncomingPhone = Microsoft.VisualBasic.Right(IncomingPhone, _MatchLength)
+        If IncomingPhone.Length = 0 Then Return False
 
         For _CounterBuffer = 0 To _ArrayBuffer.Count - 1
 
@@ -509,6 +510,7 @@ Public Class BlacklistMain
 
         ' Uses the same last-digits containment rule as ControlVip.
         IncomingPhone = Microsoft.VisualBasic.Right(IncomingPhone, _MatchLength)
+        If IncomingPhone.Length = 0 Then Return False
 
         For _CounterBuffer = 0 To _ArrayBuffer.Count - 1
 
