@@ -70,7 +70,7 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
 #Region "Save Settings"
     Private Sub SaveConfig()
         ' With Resume Next, any failing registry call is skipped and the remaining steps still
-        ' run.
+        ' run; a failure is reported before Update Config is set.
         On Error Resume Next
         ' Only with the radio off does the IMSI come from the stored "Current SIM". If that is
         ' empty, nothing is saved.
@@ -81,7 +81,7 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
                 Return
             End If
         End If
-        Dim countnum As Integer = Registry.CurrentUser.OpenSubKey("software", True).GetSubKeyNames().Count
+        Dim countnum As Integer = Registry.LocalMachine.OpenSubKey("software\Blacklist", True).GetSubKeyNames().Count
         Dim i, val As Integer
         Dim Flage As Boolean = False
         If AutoPower.Count = 0 Then
@@ -95,9 +95,8 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
             AutoPowerTime = AutoPower(0) & "|" & AutoPower(1) & "|" & AutoPower(2) & "|" & AutoPower(3)
         End If
         For val = 0 To countnum - 1
-            ' Contains is a substring match, so any subkey name that includes "Blacklist" counts
-            ' as found.
-            If Registry.CurrentUser.OpenSubKey("software").GetSubKeyNames(val).Contains("Blacklist") Then Flage = True : Exit For
+            ' The tree counts as found only when this SIM has its own key under Blacklist.
+            If Registry.LocalMachine.OpenSubKey("software\Blacklist").GetSubKeyNames(val) = ImsiNumber Then Flage = True : Exit For
         Next
         If Flage = False Then
             Registry.LocalMachine.OpenSubKey("software", True).CreateSubKey("Blacklist")
@@ -168,7 +167,8 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
                 Registry.SetValue(_SubkeysPatterns, "Number " & i.ToString, CStr(PatternListBox.Items.Item(i)))
             Next
         End If
-        ' Written after every setting and list value above.
+        ' Written after every setting and list value above, and only when none of them failed.
+        If Err.Number <> 0 Then MsgBox("I can't save setting. " & Err.Description, MsgBoxStyle.Critical, "Save error") : Return
         Registry.LocalMachine.OpenSubKey("Software", True).OpenSubKey("Blacklist", True).SetValue("Update Config", "1", RegistryValueKind.DWord)
         WaitPanel.Visible = True
         CurrentPanel.Enabled = Not WaitPanel.Visible

@@ -75,14 +75,14 @@ Partial Public Class Main_Settings
             ' Count the imsi into Blacklist 
             SubCount = Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist").GetSubKeyNames.Count
             For i = 0 To SubCount - 1
-                If Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist").GetValueNames(i).Contains(ImsiNumber) Then
+                If Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist").GetSubKeyNames(i).Contains(ImsiNumber) Then
                     FindIMSI = True
                 End If
             Next
         End If
-        ' The tree is built only when no matching subkey was found. Each parent key is created
-        ' before its children.
-        If FindSub = False Then
+        ' The tree is built when no matching subkey or no key for this SIM was found. Each parent
+        ' key is created before its children.
+        If FindSub = False Or FindIMSI = False Then
             Registry.LocalMachine.OpenSubKey("software", True).CreateSubKey("Blacklist")
             Registry.LocalMachine.OpenSubKey("software", True).OpenSubKey("Blacklist", True).CreateSubKey(ImsiNumber)
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Setting")
