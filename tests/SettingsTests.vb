@@ -45,6 +45,20 @@ Public Class SettingsTests
                     End Sub)
     End Sub
 
+    ''' <summary>The program as its own process, as the phone starts it: its window slides in from the bottom.</summary>
+    <Fact>
+    Public Sub Start_SlidesIn()
+        Dim info As New ProcessStartInfo("mono", """Blacklist Setting.exe""") With {.WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False, .RedirectStandardError = True}
+        info.EnvironmentVariables("HOME") = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+        Using settings As Diagnostics.Process = Diagnostics.Process.Start(info)
+            Dim printed As Threading.Tasks.Task(Of String) = settings.StandardError.ReadLineAsync()
+            Dim slid As Boolean = printed.Wait(30000)
+            settings.Kill()
+            Assert.True(slid)
+            Assert.Equal("AnimateWindow 1000 262152", printed.Result)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Start_WithoutSim_WarnsAndUsesTheLastSim()
         Registry.SetValue(Profile & "BlackList", "Number 0", "3471234567")

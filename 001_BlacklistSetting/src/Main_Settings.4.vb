@@ -366,7 +366,7 @@ Partial Public Class Main_Settings
         Cursor.Hide()
 
         ' Slides for 1000 ms from bottom to top.
-        AnimateWindow(Me.Handle, 1000, AnimateWindowFlags.AW_VER_NEGATIVE Or AnimateWindowFlags.AW_HIDE Or AnimateWindowFlags.AW_SLIDE)
+        AnimateWindow(Me.Handle, 1000, AnimateWindowFlags.AW_VER_NEGATIVE Or AnimateWindowFlags.AW_SLIDE)
 
         Me.Show()
 

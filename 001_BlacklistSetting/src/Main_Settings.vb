@@ -92,10 +92,10 @@ Partial Public Class Main_Settings
 
 #Region "Fields"
     ''' <summary>
-    ''' Declare binds through P/Invoke on the first call, not when the form loads. If user32.dll or
-    ''' its AnimateWindow export is missing on the device, that call throws instead.
+    ''' Declare binds through P/Invoke on the first call, not when the form loads. On the phone the
+    ''' window functions are in coredll.dll; if its AnimateWindow export is missing, that call throws.
     ''' </summary>
-    Public Declare Function AnimateWindow Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal time As Integer, ByVal flags As AnimateWindowFlags) As Boolean
+    Public Declare Function AnimateWindow Lib "coredll.dll" (ByVal hwnd As IntPtr, ByVal time As Integer, ByVal flags As AnimateWindowFlags) As Boolean
 
 #End Region
 
