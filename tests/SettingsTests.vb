@@ -158,6 +158,9 @@ Public Class SettingsTests
                         Assert.Equal(2, form.WhiteListBox.Items.Count)
                         Run(form, "DelBtnPic_Click")
                         Assert.Equal({"0612345"}, Items(form.WhiteListBox))
+                        form.CandidateTextBox.Text = "021234"
+                        Run(form, "CandidateAddBtnPic_Click")
+                        Assert.Equal({"0612345", "021234"}, Items(form.WhiteListBox))
                     End Sub)
     End Sub
 

@@ -231,10 +231,9 @@ Public Class ContactSelection
             AreCodeLength = Main_Settings.AreaCodeTxt.TextLength
             ListView1.CheckBoxes = True
 
-            ' When the area-code text appears anywhere in the number, the first AreCodeLength
-            ' characters are cut, wherever the match was. With "+39", "+393331234567" becomes
-            ' "3331234567".
-            If p.Contains(AreaCodeIndex) Then p = p.Substring(AreCodeLength) ' Here we strip the area code 
+            ' When the number starts with the area-code text, its first AreCodeLength characters
+            ' are cut. With "+39", "+393331234567" becomes "3331234567".
+            If p.StartsWith(AreaCodeIndex) Then p = p.Substring(AreCodeLength) ' Here we strip the area code 
             ' Empty fields produce no row, so a contact gives between zero and eight rows, each
             ' labelled with its field.
             If p <> "" Then                                                              ' from the phone number 
@@ -243,49 +242,49 @@ Public Class ContactSelection
                     Trim(_CeName), _
                             Trim(p)}))
             End If
-            If m.Contains(AreaCodeIndex) Then m = m.Substring(AreCodeLength) ' Here we strip the area code 
+            If m.StartsWith(AreaCodeIndex) Then m = m.Substring(AreCodeLength) ' Here we strip the area code 
             If m <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Home)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
                             Trim(m)}))
             End If
-            If n.Contains(AreaCodeIndex) Then n = n.Substring(AreCodeLength) ' Here we strip the area code 
+            If n.StartsWith(AreaCodeIndex) Then n = n.Substring(AreCodeLength) ' Here we strip the area code 
             If n <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Home2)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
                             Trim(n)}))
             End If
-            If j.Contains(AreaCodeIndex) Then j = j.Substring(AreCodeLength) ' Here we strip the area code 
+            If j.StartsWith(AreaCodeIndex) Then j = j.Substring(AreCodeLength) ' Here we strip the area code 
             If j <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Business)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
                             Trim(j)}))
             End If
-            If k.Contains(AreaCodeIndex) Then k = k.Substring(AreCodeLength) ' Here we strip the area code 
+            If k.StartsWith(AreaCodeIndex) Then k = k.Substring(AreCodeLength) ' Here we strip the area code 
             If k <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Business2)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
                             Trim(k)}))
             End If
-            If s.Contains(AreaCodeIndex) Then s = s.Substring(AreCodeLength) ' Here we strip the area code 
+            If s.StartsWith(AreaCodeIndex) Then s = s.Substring(AreCodeLength) ' Here we strip the area code 
             If s <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Radio)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
                             Trim(s)}))
             End If
-            If r.Contains(AreaCodeIndex) Then r = r.Substring(AreCodeLength) ' Here we strip the area code 
+            If r.StartsWith(AreaCodeIndex) Then r = r.Substring(AreCodeLength) ' Here we strip the area code 
             If r <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Car)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
                             Trim(r)}))
             End If
-            If l.Contains(AreaCodeIndex) Then l = l.Substring(AreCodeLength) ' Here we strip the area code 
+            If l.StartsWith(AreaCodeIndex) Then l = l.Substring(AreCodeLength) ' Here we strip the area code 
             If l <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Company)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
@@ -335,7 +334,7 @@ Public Class ContactSelection
             _CePhone = MySimPhoneBook(x).Address                             ' Once I have attributed number and name to substring
             AreaCodeIndex = Main_Settings.AreaCodeTxt.Text                                        ' ("_CePhone" and "_CeName") I put them into the List.
             AreCodeLength = Main_Settings.AreaCodeTxt.TextLength
-            If _CePhone.Contains(AreaCodeIndex) Then _CePhone = _CePhone.Substring(AreCodeLength)
+            If _CePhone.StartsWith(AreaCodeIndex) Then _CePhone = _CePhone.Substring(AreCodeLength)
             ' A SIM entry whose reading raised an error gets no row. The error is cleared so the
             ' next entry is not skipped as well.
             If Err.Number = 0 Then

@@ -337,10 +337,9 @@ Partial Public Class Main_Settings
         Next
 1:      Select Case True
             Case WhiteListBox.Visible Or BlackListBox.Visible
-                ' Mid is 1-based, so this drops the first AreaCode.Length characters whether or
-                ' not the text starts with the area code. With a 3-character AreaCode, "0041234"
-                ' becomes "1234".
-                CandidateTextBox.Text = Mid(CandidateTextBox.Text, AreaCode.Length + 1, CandidateTextBox.Text.Length)
+                ' Mid is 1-based, so this drops the first AreaCode.Length characters when the text
+                ' starts with the area code. With AreaCode "+39", "+390612" becomes "0612".
+                If CandidateTextBox.Text.StartsWith(AreaCode) Then CandidateTextBox.Text = Mid(CandidateTextBox.Text, AreaCode.Length + 1, CandidateTextBox.Text.Length)
         End Select
         ' A number added to one phone list is taken out of the other, so it does not stay in both
         ' the black and the white list.
