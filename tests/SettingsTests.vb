@@ -177,7 +177,7 @@ Public Class SettingsTests
                         Assert.Equal({"3471234567", "3339876543"}, phone.Select(Function(row) row.SubItems(1).Text))
                         Assert.Equal(Drawing.Color.Green, phone(1).ForeColor)
                         Dim sim As ListViewItem = picker.ListView2.Items.Cast(Of ListViewItem).Last
-                        Assert.Equal("3401112223", sim.SubItems(1).Text)
+                        Assert.Equal({"021234567", "3401112223"}, picker.ListView2.Items.Cast(Of ListViewItem).Select(Function(row) row.SubItems(1).Text))
                         Assert.Equal(Drawing.Color.Red, sim.ForeColor)
                         phone(0).Checked = True
                         phone(1).Checked = True

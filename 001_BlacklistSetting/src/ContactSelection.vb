@@ -92,15 +92,15 @@ Public Class ContactSelection
                     For _CeCheckWasChecked = 0 To ListView1.Items.Count - 1
                         If ListView1.Items(_CeCheckWasChecked).Checked = True Then
                             ' Green marks a number already in the allowed list. Blocking it
-                            ' removes every allowed entry whose text contains this number.
+                            ' removes every allowed entry equal to this number, from the end so
+                            ' that no entry is skipped.
                             If ListView1.Items(_CeCheckWasChecked).ForeColor = Drawing.Color.Green Then
-                                For k = 0 To Main_Settings.WhiteListBox.Items.Count - 1
-                                    If .WhiteListBox.Items(k).ToString.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .WhiteListBox.Items.RemoveAt(k)
+                                For k = Main_Settings.WhiteListBox.Items.Count - 1 To 0 Step -1
+                                    If .WhiteListBox.Items(k).ToString = ListView1.Items(_CeCheckWasChecked).SubItems(1).Text Then .WhiteListBox.Items.RemoveAt(k)
                                 Next
                             End If
-                            ' A number is added only if it appears nowhere in the snapshot Y,
-                            ' because the check is a substring test on the joined string.
-                            If Not Y.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .BlackListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
+                            ' A number is added only if it is not an entry of the snapshot Y.
+                            If Not (Y & "|").Contains("|" & ListView1.Items(_CeCheckWasChecked).SubItems(1).Text & "|") Then .BlackListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
                         End If
                     Next
                 End If
@@ -110,11 +110,11 @@ Public Class ContactSelection
                             ' Red marks a number already in the blocked list. Allowing it removes
                             ' it from the blocked list first.
                             If ListView1.Items(_CeCheckWasChecked).ForeColor = Drawing.Color.Red Then
-                                For k = 0 To Main_Settings.BlackListBox.Items.Count - 1
-                                    If .BlackListBox.Items(k).ToString.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .BlackListBox.Items.RemoveAt(k)
+                                For k = Main_Settings.BlackListBox.Items.Count - 1 To 0 Step -1
+                                    If .BlackListBox.Items(k).ToString = ListView1.Items(_CeCheckWasChecked).SubItems(1).Text Then .BlackListBox.Items.RemoveAt(k)
                                 Next
                             End If
-                            If Not z.Contains(ListView1.Items(_CeCheckWasChecked).SubItems(1).Text) Then .WhiteListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
+                            If Not (z & "|").Contains("|" & ListView1.Items(_CeCheckWasChecked).SubItems(1).Text & "|") Then .WhiteListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
                         End If
                     Next
                 End If
@@ -124,11 +124,11 @@ Public Class ContactSelection
                     For x = 0 To ListView2.Items.Count - 1
                         If ListView2.Items(x).Checked = True Then
                             If ListView2.Items(x).ForeColor = Drawing.Color.Green Then
-                                For WhiteTickIndex = 0 To Main_Settings.WhiteListBox.Items.Count - 1
-                                    If .WhiteListBox.Items(WhiteTickIndex).ToString.Contains(ListView2.Items(x).SubItems(1).Text) Then .WhiteListBox.Items.RemoveAt(WhiteTickIndex)
+                                For WhiteTickIndex = Main_Settings.WhiteListBox.Items.Count - 1 To 0 Step -1
+                                    If .WhiteListBox.Items(WhiteTickIndex).ToString = ListView2.Items(x).SubItems(1).Text Then .WhiteListBox.Items.RemoveAt(WhiteTickIndex)
                                 Next
                             End If
-                            If Not Y.Contains(ListView2.Items(x).SubItems(1).Text) Then .BlackListBox.Items.Add((ListView2.Items(x).SubItems(1).Text))
+                            If Not (Y & "|").Contains("|" & ListView2.Items(x).SubItems(1).Text & "|") Then .BlackListBox.Items.Add((ListView2.Items(x).SubItems(1).Text))
                         End If
                     Next
                 End If
@@ -136,11 +136,11 @@ Public Class ContactSelection
                     For x = 0 To ListView2.Items.Count - 1
                         If ListView2.Items(x).Checked = True Then
                             If ListView2.Items(x).ForeColor = Drawing.Color.Red Then
-                                For j = 0 To Main_Settings.BlackListBox.Items.Count - 1
-                                    If .BlackListBox.Items(j).ToString.Contains(ListView2.Items(x).SubItems(1).Text) Then .BlackListBox.Items.RemoveAt(j)
+                                For j = Main_Settings.BlackListBox.Items.Count - 1 To 0 Step -1
+                                    If .BlackListBox.Items(j).ToString = ListView2.Items(x).SubItems(1).Text Then .BlackListBox.Items.RemoveAt(j)
                                 Next
                             End If
-                            If Not z.Contains(ListView2.Items(x).SubItems(1).Text) Then .WhiteListBox.Items.Add((ListView2.Items(x).SubItems(1).Text))
+                            If Not (z & "|").Contains("|" & ListView2.Items(x).SubItems(1).Text & "|") Then .WhiteListBox.Items.Add((ListView2.Items(x).SubItems(1).Text))
                         End If
                     Next
                 End If
@@ -208,7 +208,7 @@ Public Class ContactSelection
         End With
 
         ' Blacklist/White list setup concerning Outlook Contacts 
-        nameProperty = Nothing
+        nameProperty = System.ComponentModel.TypeDescriptor.GetProperties(GetType(Contact))("FirstName")
         nameProperty.SetValue(Pocketoutlook1, "FirstName")
         Pocketoutlook1.Contacts.Items.ApplySort(nameProperty, System.ComponentModel.ListSortDirection.Descending)
 
@@ -425,7 +425,7 @@ Public Class ContactSelection
         End With
 
         ' Clears any highlighted row so that only tick state and colour show list membership.
-        For _CeCheckWasChecked1 = 0 To ListViewX.SelectedIndices.Count
+        For _CeCheckWasChecked1 = ListViewX.SelectedIndices.Count - 1 To 0 Step -1
             ListViewX.Items(ListViewX.SelectedIndices(_CeCheckWasChecked1)).Selected = False
         Next
     End Sub
