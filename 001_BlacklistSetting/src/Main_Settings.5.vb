@@ -32,7 +32,7 @@ Partial Public Class Main_Settings
             Case BlockAll
                 BlockAllPic.Image = RadioBtnList.Images(1)
             Case BlockList
-                AllowVipPic.Image = RadioBtnList.Images(1)
+                AlwaysBlacklistPic.Image = CheckPicList.Images(1)
             Case Scheduled
                 ScheduledPic.Image = RadioBtnList.Images(1)
         End Select
@@ -218,6 +218,7 @@ Partial Public Class Main_Settings
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
         e.Graphics.DrawString(Pstring, f, sb, rec, sf)
+        f.Dispose() : sb.Dispose() : myPen.Dispose() : sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -613,6 +614,8 @@ Partial Public Class Main_Settings
         AllDaysPic.Visible = True
         WeekEndPic.Visible = True
         WeekPic.Visible = True
+        ' Leaving auto-power mode here makes the hour buttons edit AmTime instead of AutoPower.
+        AutoPowerParam = False
         ' An end hour of 0 means the window was never set, so it defaults to 13 and the new window
         ' covers the whole AM range.
         If AmTime(2) = 0 Then AmTime(2) = 13
