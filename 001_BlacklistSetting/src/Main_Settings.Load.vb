@@ -28,14 +28,10 @@ Partial Public Class Main_Settings
         Dim i As Integer
         Dim FindSub As Boolean
         Dim FindIMSI As Boolean
-        Dim TempArray() As String
         'Count number of subkeys into Software
         Dim SubCount As Integer = Registry.LocalMachine.OpenSubKey("software", True).GetSubKeyNames.Count
         FindSub = False
         FindIMSI = False
-
-        Dim myDocuments As String = System.Environment.GetFolderPath(Environment.SpecialFolder.Programs)
-        TempArray = myDocuments.ToString.Split("\")
 
         ImsiNumber = GetIMSINumber()
 
@@ -48,7 +44,7 @@ Partial Public Class Main_Settings
         If ImsiNumber.Length > 0 Then
             Registry.SetValue(_SubKeyApplication, "Current SIM", ImsiNumber)
         Else
-            ImsiNumber = CStr(Registry.GetValue(Registry.LocalMachine.ToString & "\SOFTWARE\Blacklist", "Current SIM", Nothing))
+            ImsiNumber = CStr(Registry.GetValue(_SubKeyApplication, "Current SIM", Nothing))
         End If
 
         If ImsiNumber.Length = 0 Then MsgBox("Error getting SIM Serial, Multiprofile function disabled")
@@ -250,8 +246,6 @@ Partial Public Class Main_Settings
 
     Public Function PhoneControl(Optional ByVal Enable As Boolean = True) As Boolean
 
-        Dim FixAstrophoneBug As Boolean = True
-
         Dim theTapi As New Tapi()
         theTapi.Initialize()
 
@@ -279,7 +273,7 @@ Partial Public Class Main_Settings
             ' mirrors Enable.
             CellTSP.lineSetEquipmentState(theOperatorLine.hLine, 4)
             Resulting = 0
-        ElseIf Enable = FixAstrophoneBug Then
+        ElseIf Enable = True Then
             CellTSP.lineSetEquipmentState(theOperatorLine.hLine, 5)
             Resulting = 1
 
@@ -303,11 +297,6 @@ Partial Public Class Main_Settings
 
         ' The form stays hidden while it loads and is shown again at the end of Load.
         Me.Hide()
-        Dim Answer As MsgBoxResult
-        Select Case Answer
-            Case MsgBoxResult.Ok
-                Application.Exit()
-        End Select
         ' The system language is applied first. LoadConfig then reapplies the saved choice.
         Localized()
         Cursor.Current = Cursors.WaitCursor

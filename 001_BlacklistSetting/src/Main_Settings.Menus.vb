@@ -26,8 +26,8 @@ Partial Public Class Main_Settings
     ''' 00.
     ''' </summary>
     Private Sub MinStartUp_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MinStartUp.MouseUp
-        Dim Minimized As Integer
-        Minimized = Val(MStartLbl.Text)
+        Dim MinuteValue As Integer
+        MinuteValue = Val(MStartLbl.Text)
         MinStartUp.Image = ImgUpDown.Images(0)
         If AutoPowerParam = True Then
             ' Val(...) + 1 is stored back unpadded, so "5" becomes "6". Only the label gets the
@@ -41,16 +41,16 @@ Partial Public Class Main_Settings
                 MStartLbl.Text = "0" & MStartLbl.Text
             End If
         Else
-            Minimized = Minimized + 1
-            If Minimized > 59 Then
-                Minimized = 0
+            MinuteValue = MinuteValue + 1
+            If MinuteValue > 59 Then
+                MinuteValue = 0
             End If
             ' One-digit minutes are padded, so 7 shows as "07".
-            Select Case Minimized
+            Select Case MinuteValue
                 Case 0 To 9
-                    MStartLbl.Text = "0" & Minimized
+                    MStartLbl.Text = "0" & MinuteValue
                 Case Else
-                    MStartLbl.Text = Minimized
+                    MStartLbl.Text = MinuteValue
             End Select
             TimeUpdate()
         End If
@@ -68,8 +68,8 @@ Partial Public Class Main_Settings
     ''' This uses the same scheme as MinStartUp_MouseUp in reverse, so 00 wraps to 59.
     ''' </summary>
     Private Sub MinDownStart_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MinDownStart.MouseUp
-        Dim Minimized As Integer
-        Minimized = Val(MStartLbl.Text)
+        Dim MinuteValue As Integer
+        MinuteValue = Val(MStartLbl.Text)
         MinDownStart.Image = ImgUpDown.Images(2)
         If AutoPowerParam = True Then
             AutoPower(1) = Val(AutoPower(1)) - 1
@@ -81,15 +81,15 @@ Partial Public Class Main_Settings
                 MStartLbl.Text = "0" & MStartLbl.Text
             End If
         Else
-            Minimized = Minimized - 1
-            If Minimized < 0 Then
-                Minimized = 59
+            MinuteValue = MinuteValue - 1
+            If MinuteValue < 0 Then
+                MinuteValue = 59
             End If
-            Select Case Minimized
+            Select Case MinuteValue
                 Case 0 To 9
-                    MStartLbl.Text = "0" & Minimized
+                    MStartLbl.Text = "0" & MinuteValue
                 Case Else
-                    MStartLbl.Text = Minimized
+                    MStartLbl.Text = MinuteValue
             End Select
             TimeUpdate()
         End If
@@ -101,8 +101,8 @@ Partial Public Class Main_Settings
     ''' This works like MinStartUp_MouseUp, but for the end minute held in AutoPower(3).
     ''' </summary>
     Private Sub MinUpEnd_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MinUpEnd.MouseUp
-        Dim Minimized As Integer
-        Minimized = Val(MEndLbl.Text)
+        Dim MinuteValue As Integer
+        MinuteValue = Val(MEndLbl.Text)
         MinUpEnd.Image = ImgUpDown.Images(0)
         If AutoPowerParam = True Then
             AutoPower(3) = Val(AutoPower(3)) + 1
@@ -114,15 +114,15 @@ Partial Public Class Main_Settings
                 MEndLbl.Text = "0" & MEndLbl.Text
             End If
         Else
-            Minimized = Minimized + 1
-            If Minimized > 59 Then
-                Minimized = 0
+            MinuteValue = MinuteValue + 1
+            If MinuteValue > 59 Then
+                MinuteValue = 0
             End If
-            Select Case Minimized
+            Select Case MinuteValue
                 Case 0 To 9
-                    MEndLbl.Text = "0" & Minimized
+                    MEndLbl.Text = "0" & MinuteValue
                 Case Else
-                    MEndLbl.Text = Minimized
+                    MEndLbl.Text = MinuteValue
             End Select
             TimeUpdate()
         End If
@@ -134,8 +134,8 @@ Partial Public Class Main_Settings
     ''' This is the reverse of MinUpEnd_MouseUp, so 00 wraps to 59.
     ''' </summary>
     Private Sub MinDownEnd_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MinDownEnd.MouseUp
-        Dim Minimized As Integer
-        Minimized = Val(MEndLbl.Text)
+        Dim MinuteValue As Integer
+        MinuteValue = Val(MEndLbl.Text)
         MinDownEnd.Image = ImgUpDown.Images(2)
         If AutoPowerParam = True Then
             AutoPower(3) = Val(AutoPower(3)) - 1
@@ -147,15 +147,15 @@ Partial Public Class Main_Settings
                 MEndLbl.Text = "0" & MEndLbl.Text
             End If
         Else
-            Minimized = Minimized - 1
-            If Minimized < 0 Then
-                Minimized = 59
+            MinuteValue = MinuteValue - 1
+            If MinuteValue < 0 Then
+                MinuteValue = 59
             End If
-            Select Case Minimized
+            Select Case MinuteValue
                 Case 0 To 9
-                    MEndLbl.Text = "0" & Minimized
+                    MEndLbl.Text = "0" & MinuteValue
                 Case Else
-                    MEndLbl.Text = Minimized
+                    MEndLbl.Text = MinuteValue
             End Select
             TimeUpdate()
         End If
@@ -173,15 +173,15 @@ Partial Public Class Main_Settings
     ''' together.
     ''' </summary>
     Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
-        Dim lmpdowload As New ProcessStartInfo
-        lmpdowload.FileName = "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"
-        Process.Start(lmpdowload)
+        Dim Page As New ProcessStartInfo
+        Page.FileName = "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"
+        Process.Start(Page)
     End Sub
 
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
-        Dim lmpdowload As New ProcessStartInfo
-        lmpdowload.FileName = "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"
-        Process.Start(lmpdowload)
+        Dim Page As New ProcessStartInfo
+        Page.FileName = "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=jdev%40mail%2eexample&lc=US&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest"
+        Process.Start(Page)
     End Sub
 
     Private Sub CloseBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -404,9 +404,9 @@ Partial Public Class Main_Settings
         MEndLbl.Text = AutoPower(3)
     End Sub
     Private Sub LinkSiteLbl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkSiteLbl.Click
-        Dim lmpdowload As New ProcessStartInfo
-        lmpdowload.FileName = "http://www.vendor.example/pagine"
-        Process.Start(lmpdowload)
+        Dim Page As New ProcessStartInfo
+        Page.FileName = "http://www.vendor.example/pagine"
+        Process.Start(Page)
     End Sub
     Private Sub BlockAnonymousBtnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BlockAnonymousBtnPic.Click
         BlockAnonymous = Not BlockAnonymous
@@ -560,7 +560,7 @@ Friend Module MainMod
         m_RegName(1) = "Blacklisted Anonymous"
         m_RegName(2) = "Allow VIP"
         m_RegName(4) = "Include SMS"
-        m_RegName(5) = "Start Minimized"
+        m_RegName(5) = "Start MinuteValue"
         m_RegName(6) = "Start On Startup"
         m_RegName(7) = "Show Icon Tray"
         m_RegName(8) = "Show Warning"

@@ -1,7 +1,7 @@
 Partial Public Class Main_Settings
     Inherits System.Windows.Forms.Form
 
-    Private Sub RightPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackPic.Click
+    Private Sub BackPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackPic.Click
         On Error Resume Next
         RevertSlidePanelAction(CurrentPanel)
     End Sub
@@ -9,11 +9,11 @@ Partial Public Class Main_Settings
     ''' <summary>
     ''' Images(1) is the pressed look and Images(0) the raised one.
     ''' </summary>
-    Private Sub RightPic_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BackPic.MouseDown
+    Private Sub BackPic_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BackPic.MouseDown
         BackPic.Image = ImagesControlList.Images(1)
     End Sub
 
-    Private Sub RightPic_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BackPic.MouseUp
+    Private Sub BackPic_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BackPic.MouseUp
         BackPic.Image = ImagesControlList.Images(0)
     End Sub
     Private Sub SyncronizedObject()
@@ -160,11 +160,8 @@ Partial Public Class Main_Settings
         ' Errors from creating or deleting the link are skipped by On Error Resume Next.
         StartOnStartup = Not StartOnStartup
         WindowsStartPic.Image = ImageCheckChange(WindowsStartPic, StartOnStartup)
-        On Error Resume Next
 
         Dim StartUpDirectories As String = System.Environment.GetFolderPath(Environment.SpecialFolder.Startup)
-        Dim TmpString As String
-        TmpString = "\Windows\"
 
         If StartOnStartup Then
             ' A shortcut in the Startup folder pointing to the program file makes it start at
@@ -388,13 +385,9 @@ Partial Public Class Main_Settings
             Exit Sub
         End If
         ContactAddBtnPic.Image = ContactAddImageUp
-        Dim ContactList1 As New Microsoft.WindowsMobile.Forms.ChooseContactDialog
         Cursor.Current = Cursors.WaitCursor
         Cursor.Show()
         Refresh()
-        Dim cs As New ContactSelection
-        ' Calling Show on the class name shows its default form instance, so the form shown is not
-        ' cs.
         ContactSelection.Show()
         Cursor.Current = Cursors.Default
         Cursor.Hide()

@@ -11,16 +11,7 @@ Partial Public Class Main_Settings
 ''' Maps the flag to an index in CheckPicList: False gives image 0 and True gives image 1.
 ''' </summary>
 Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boolean) As Drawing.Image
-        Dim Triger As Integer = 0
-        Select Case ValueVar
-            Case Is = False
-                Triger = 0
-
-            Case Is = True
-                Triger = 1
-
-        End Select
-        Return CheckPicList.Images(Triger)
+        Return CheckPicList.Images(If(ValueVar, 1, 0))
     End Function
     ''' <summary>
     ''' Resets all three mode pictures to image 0 and returns image 1, so the caller assigns the
@@ -83,7 +74,7 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
         End If
         Dim countnum As Integer = Registry.LocalMachine.OpenSubKey("software\Blacklist", True).GetSubKeyNames().Count
         Dim i, val As Integer
-        Dim Flage As Boolean = False
+        Dim SimKeyFound As Boolean = False
         If AutoPower.Count = 0 Then
             For i = 0 To 3
                 AutoPower(i) = "00"
@@ -96,9 +87,9 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
         End If
         For val = 0 To countnum - 1
             ' The tree counts as found only when this SIM has its own key under Blacklist.
-            If Registry.LocalMachine.OpenSubKey("software\Blacklist").GetSubKeyNames(val) = ImsiNumber Then Flage = True : Exit For
+            If Registry.LocalMachine.OpenSubKey("software\Blacklist").GetSubKeyNames(val) = ImsiNumber Then SimKeyFound = True : Exit For
         Next
-        If Flage = False Then
+        If SimKeyFound = False Then
             Registry.LocalMachine.OpenSubKey("software", True).CreateSubKey("Blacklist")
             Registry.LocalMachine.OpenSubKey("software", True).OpenSubKey("Blacklist", True).CreateSubKey(ImsiNumber)
             Registry.LocalMachine.OpenSubKey("software").OpenSubKey("Blacklist", True).OpenSubKey(ImsiNumber, True).CreateSubKey("Setting")
@@ -152,17 +143,17 @@ Private Function ImageCheckChange(ByVal Obj As PictureBox, ByVal ValueVar As Boo
             Next
         End If
         ' Names are zero-based and follow the list box order: item 0 is saved as "Number 0".
-        If BlackListBox.Items.Count <> 0 Then '1]
+        If BlackListBox.Items.Count <> 0 Then
             For i = 0 To BlackListBox.Items.Count - 1
                 Registry.SetValue(_SubkeysNumbersBlack, "Number " & i.ToString, CStr(BlackListBox.Items.Item(i)))
             Next
         End If
-        If WhiteListBox.Items.Count <> 0 Then '2]
+        If WhiteListBox.Items.Count <> 0 Then
             For i = 0 To WhiteListBox.Items.Count - 1
                 Registry.SetValue(_SubkeysNumbersVip, "Number " & i.ToString, CStr(WhiteListBox.Items.Item(i)))
             Next
         End If
-        If PatternListBox.Items.Count <> 0 Then '3]
+        If PatternListBox.Items.Count <> 0 Then
             For i = 0 To PatternListBox.Items.Count - 1
                 Registry.SetValue(_SubkeysPatterns, "Number " & i.ToString, CStr(PatternListBox.Items.Item(i)))
             Next
