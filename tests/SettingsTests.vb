@@ -181,12 +181,12 @@ Public Class SettingsTests
                         Assert.Equal(Drawing.Color.Red, sim.ForeColor)
                         phone(0).Checked = True
                         phone(1).Checked = True
-                        Run(picker, "MenuItem1_Click")
+                        Run(picker, "SelectMnu_Click")
                         Assert.Equal({"3401112223", "3471234567", "3339876543"}, Items(form.BlackListBox))
                         Assert.Empty(Items(form.WhiteListBox))
                         picker.Show()
                         picker.ListView2.Items(0).Checked = False
-                        Run(picker, "MenuItem2_Click")
+                        Run(picker, "AbortMnu_Click")
                         Assert.False(picker.Visible)
                         Assert.Contains("3401112223", Items(form.BlackListBox))
                     End Sub)

@@ -45,7 +45,7 @@ Public Class ContactSelection
     ''' Cancelling leaves both lists as they were; only the checkbox ticks on this form are left
     ''' unsaved.
     ''' </summary>
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbortMnu.Click
+    Private Sub AbortMnu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbortMnu.Click
         On Error Resume Next
         Me.Hide()
         Main_Settings.Show()
@@ -57,9 +57,9 @@ Public Class ContactSelection
     ''' ticked row that is in the opposite list is removed from it first. Errors are skipped, not
     ''' reported.
     ''' </summary>
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectMnu.Click
+    Private Sub SelectMnu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectMnu.Click
         On Error Resume Next
-        Dim _CeCheckWasChecked As Integer
+        Dim Row As Integer
         Dim x As Integer
         Dim WhiteTickIndex As Integer
         Dim k As Integer
@@ -89,32 +89,32 @@ Public Class ContactSelection
             If PhoneTab.SelectedIndex = 0 Then
                 'here we turn on the trigger for black List
                 If .BlackListBox.Visible = True Then
-                    For _CeCheckWasChecked = 0 To ListView1.Items.Count - 1
-                        If ListView1.Items(_CeCheckWasChecked).Checked = True Then
+                    For Row = 0 To ListView1.Items.Count - 1
+                        If ListView1.Items(Row).Checked = True Then
                             ' Green marks a number already in the allowed list. Blocking it
                             ' removes every allowed entry equal to this number, from the end so
                             ' that no entry is skipped.
-                            If ListView1.Items(_CeCheckWasChecked).ForeColor = Drawing.Color.Green Then
+                            If ListView1.Items(Row).ForeColor = Drawing.Color.Green Then
                                 For k = Main_Settings.WhiteListBox.Items.Count - 1 To 0 Step -1
-                                    If .WhiteListBox.Items(k).ToString = ListView1.Items(_CeCheckWasChecked).SubItems(1).Text Then .WhiteListBox.Items.RemoveAt(k)
+                                    If .WhiteListBox.Items(k).ToString = ListView1.Items(Row).SubItems(1).Text Then .WhiteListBox.Items.RemoveAt(k)
                                 Next
                             End If
                             ' A number is added only if it is not an entry of the snapshot Y.
-                            If Not (Y & "|").Contains("|" & ListView1.Items(_CeCheckWasChecked).SubItems(1).Text & "|") Then .BlackListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
+                            If Not (Y & "|").Contains("|" & ListView1.Items(Row).SubItems(1).Text & "|") Then .BlackListBox.Items.Add((ListView1.Items(Row).SubItems(1).Text))
                         End If
                     Next
                 End If
                 If .WhiteListBox.Visible = True Then
-                    For _CeCheckWasChecked = 0 To ListView1.Items.Count - 1
-                        If ListView1.Items(_CeCheckWasChecked).Checked = True Then
+                    For Row = 0 To ListView1.Items.Count - 1
+                        If ListView1.Items(Row).Checked = True Then
                             ' Red marks a number already in the blocked list. Allowing it removes
                             ' it from the blocked list first.
-                            If ListView1.Items(_CeCheckWasChecked).ForeColor = Drawing.Color.Red Then
+                            If ListView1.Items(Row).ForeColor = Drawing.Color.Red Then
                                 For k = Main_Settings.BlackListBox.Items.Count - 1 To 0 Step -1
-                                    If .BlackListBox.Items(k).ToString = ListView1.Items(_CeCheckWasChecked).SubItems(1).Text Then .BlackListBox.Items.RemoveAt(k)
+                                    If .BlackListBox.Items(k).ToString = ListView1.Items(Row).SubItems(1).Text Then .BlackListBox.Items.RemoveAt(k)
                                 Next
                             End If
-                            If Not (z & "|").Contains("|" & ListView1.Items(_CeCheckWasChecked).SubItems(1).Text & "|") Then .WhiteListBox.Items.Add((ListView1.Items(_CeCheckWasChecked).SubItems(1).Text))
+                            If Not (z & "|").Contains("|" & ListView1.Items(Row).SubItems(1).Text & "|") Then .WhiteListBox.Items.Add((ListView1.Items(Row).SubItems(1).Text))
                         End If
                     Next
                 End If
@@ -163,16 +163,16 @@ Public Class ContactSelection
         On Error Resume Next
 
         Dim i As Integer
-        Dim p As String
-        Dim m As String
-        Dim n As String
-        Dim j As String
-        Dim k As String
-        Dim r As String
-        Dim l As String
-        Dim s As String
-        Dim AreaCodeIndex As String
-        Dim AreCodeLength As Integer
+        Dim Mobile As String
+        Dim Home As String
+        Dim Home2 As String
+        Dim Business As String
+        Dim Business2 As String
+        Dim Car As String
+        Dim Company As String
+        Dim Radio As String
+        Dim AreaCodeText As String
+        Dim AreaCodeLength As Integer
         Dim _CeName As String
         Dim _CePhone As String
         Dim c As Integer
@@ -216,80 +216,80 @@ Public Class ContactSelection
             ' We remove all the string marking country so that in the list there aren't contacts
             ' with the same number once no matter the number format and both outlook and sim contacts
             ' get situated in the same key: first one the Numbers with Country code, sceond the names
-            p = Pocketoutlook1.Contacts.Items(c).MobileTelephoneNumber
-            m = Pocketoutlook1.Contacts.Items(c).HomeTelephoneNumber
-            n = Pocketoutlook1.Contacts.Items(c).Home2TelephoneNumber
-            j = Pocketoutlook1.Contacts.Items(c).BusinessTelephoneNumber
-            k = Pocketoutlook1.Contacts.Items(c).Business2TelephoneNumber
-            s = Pocketoutlook1.Contacts.Items(c).RadioTelephoneNumber
-            r = Pocketoutlook1.Contacts.Items(c).CarTelephoneNumber
-            l = Pocketoutlook1.Contacts.Items(c).CompanyTelephoneNumber
+            Mobile = Pocketoutlook1.Contacts.Items(c).MobileTelephoneNumber
+            Home = Pocketoutlook1.Contacts.Items(c).HomeTelephoneNumber
+            Home2 = Pocketoutlook1.Contacts.Items(c).Home2TelephoneNumber
+            Business = Pocketoutlook1.Contacts.Items(c).BusinessTelephoneNumber
+            Business2 = Pocketoutlook1.Contacts.Items(c).Business2TelephoneNumber
+            Radio = Pocketoutlook1.Contacts.Items(c).RadioTelephoneNumber
+            Car = Pocketoutlook1.Contacts.Items(c).CarTelephoneNumber
+            Company = Pocketoutlook1.Contacts.Items(c).CompanyTelephoneNumber
 
             ' The area code is taken from Main_Settings.AreaCodeTxt as it reads at load time.
             ' Changing it later does not restrip rows that are already loaded.
-            AreaCodeIndex = Main_Settings.AreaCodeTxt.Text
-            AreCodeLength = Main_Settings.AreaCodeTxt.TextLength
+            AreaCodeText = Main_Settings.AreaCodeTxt.Text
+            AreaCodeLength = Main_Settings.AreaCodeTxt.TextLength
             ListView1.CheckBoxes = True
 
-            ' When the number starts with the area-code text, its first AreCodeLength characters
+            ' When the number starts with the area-code text, its first AreaCodeLength characters
             ' are cut. With "+39", "+393331234567" becomes "3331234567".
-            If p.StartsWith(AreaCodeIndex) Then p = p.Substring(AreCodeLength) ' Here we strip the area code 
+            If Mobile.StartsWith(AreaCodeText) Then Mobile = Mobile.Substring(AreaCodeLength) ' Here we strip the area code 
             ' Empty fields produce no row, so a contact gives between zero and eight rows, each
             ' labelled with its field.
-            If p <> "" Then                                                              ' from the phone number 
+            If Mobile <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Mobile)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(p)}))
+                            Trim(Mobile)}))
             End If
-            If m.StartsWith(AreaCodeIndex) Then m = m.Substring(AreCodeLength) ' Here we strip the area code 
-            If m <> "" Then                                                              ' from the phone number 
+            If Home.StartsWith(AreaCodeText) Then Home = Home.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Home <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Home)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(m)}))
+                            Trim(Home)}))
             End If
-            If n.StartsWith(AreaCodeIndex) Then n = n.Substring(AreCodeLength) ' Here we strip the area code 
-            If n <> "" Then                                                              ' from the phone number 
+            If Home2.StartsWith(AreaCodeText) Then Home2 = Home2.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Home2 <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Home2)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(n)}))
+                            Trim(Home2)}))
             End If
-            If j.StartsWith(AreaCodeIndex) Then j = j.Substring(AreCodeLength) ' Here we strip the area code 
-            If j <> "" Then                                                              ' from the phone number 
+            If Business.StartsWith(AreaCodeText) Then Business = Business.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Business <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Business)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(j)}))
+                            Trim(Business)}))
             End If
-            If k.StartsWith(AreaCodeIndex) Then k = k.Substring(AreCodeLength) ' Here we strip the area code 
-            If k <> "" Then                                                              ' from the phone number 
+            If Business2.StartsWith(AreaCodeText) Then Business2 = Business2.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Business2 <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Business2)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(k)}))
+                            Trim(Business2)}))
             End If
-            If s.StartsWith(AreaCodeIndex) Then s = s.Substring(AreCodeLength) ' Here we strip the area code 
-            If s <> "" Then                                                              ' from the phone number 
+            If Radio.StartsWith(AreaCodeText) Then Radio = Radio.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Radio <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Radio)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(s)}))
+                            Trim(Radio)}))
             End If
-            If r.StartsWith(AreaCodeIndex) Then r = r.Substring(AreCodeLength) ' Here we strip the area code 
-            If r <> "" Then                                                              ' from the phone number 
+            If Car.StartsWith(AreaCodeText) Then Car = Car.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Car <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Car)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(r)}))
+                            Trim(Car)}))
             End If
-            If l.StartsWith(AreaCodeIndex) Then l = l.Substring(AreCodeLength) ' Here we strip the area code 
-            If l <> "" Then                                                              ' from the phone number 
+            If Company.StartsWith(AreaCodeText) Then Company = Company.Substring(AreaCodeLength) ' Here we strip the area code 
+            If Company <> "" Then                                                              ' from the phone number 
                 _CeName = Trim(Pocketoutlook1.Contacts.Items(c).FirstName) & " " & Trim(Pocketoutlook1.Contacts.Items(c).LastName) & " (Company)"
                 ListView1.Items.Add(New ListViewItem(New String() { _
                     Trim(_CeName), _
-                            Trim(l)}))
+                            Trim(Company)}))
             End If
 
             ' Only the row added last is coloured here. The Activated handler runs
@@ -332,9 +332,9 @@ Public Class ContactSelection
             ' Text is the stored name and Address the stored number of the SIM entry.
             _CeName = MySimPhoneBook(x).Text
             _CePhone = MySimPhoneBook(x).Address                             ' Once I have attributed number and name to substring
-            AreaCodeIndex = Main_Settings.AreaCodeTxt.Text                                        ' ("_CePhone" and "_CeName") I put them into the List.
-            AreCodeLength = Main_Settings.AreaCodeTxt.TextLength
-            If _CePhone.StartsWith(AreaCodeIndex) Then _CePhone = _CePhone.Substring(AreCodeLength)
+            AreaCodeText = Main_Settings.AreaCodeTxt.Text                                        ' ("_CePhone" and "_CeName") I put them into the List.
+            AreaCodeLength = Main_Settings.AreaCodeTxt.TextLength
+            If _CePhone.StartsWith(AreaCodeText) Then _CePhone = _CePhone.Substring(AreaCodeLength)
             ' A SIM entry whose reading raised an error gets no row. The error is cleared so the
             ' next entry is not skipped as well.
             If Err.Number = 0 Then
@@ -383,7 +383,7 @@ Public Class ContactSelection
     Public Sub ColorizeAndCheck(ByVal ListViewX As ListView) ' This function colors and checks the list elements
         ' according to what is in the black/whitelists
         On Error Resume Next
-        Dim _CeCheckWasChecked1 As Integer
+        Dim Index As Integer
 
         ' Both strings are rebuilt from scratch here, so removals made in Main_Settings are
         ' reflected.
@@ -392,41 +392,41 @@ Public Class ContactSelection
 
         With Main_Settings
 
-            For _CeCheckWasChecked1 = 0 To .WhiteListBox.Items.Count - 1
-                WhiteGreen = WhiteGreen & "|" & .WhiteListBox.Items(_CeCheckWasChecked1).ToString
+            For Index = 0 To .WhiteListBox.Items.Count - 1
+                WhiteGreen = WhiteGreen & "|" & .WhiteListBox.Items(Index).ToString
             Next
 
-            For _CeCheckWasChecked1 = 0 To .BlackListBox.Items.Count - 1
-                BlackRed = BlackRed & "|" & .BlackListBox.Items(_CeCheckWasChecked1).ToString
+            For Index = 0 To .BlackListBox.Items.Count - 1
+                BlackRed = BlackRed & "|" & .BlackListBox.Items(Index).ToString
             Next
 
-            For _CeCheckWasChecked1 = 0 To ListViewX.Items.Count - 1
-                If BlackRed.Contains(ListViewX.Items(_CeCheckWasChecked1).SubItems(1).Text) Then
+            For Index = 0 To ListViewX.Items.Count - 1
+                If BlackRed.Contains(ListViewX.Items(Index).SubItems(1).Text) Then
                     If .BlackListBox.Visible = True Then
-                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Red
-                        ListViewX.Items(_CeCheckWasChecked1).Checked = True
+                        ListViewX.Items(Index).ForeColor = Drawing.Color.Red
+                        ListViewX.Items(Index).Checked = True
                     Else
-                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Red
-                        ListViewX.Items(_CeCheckWasChecked1).Checked = False
+                        ListViewX.Items(Index).ForeColor = Drawing.Color.Red
+                        ListViewX.Items(Index).Checked = False
                     End If
-                ElseIf WhiteGreen.Contains(ListViewX.Items(_CeCheckWasChecked1).SubItems(1).Text) Then
+                ElseIf WhiteGreen.Contains(ListViewX.Items(Index).SubItems(1).Text) Then
                     If .BlackListBox.Visible = True Then
-                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Green
-                        ListViewX.Items(_CeCheckWasChecked1).Checked = False
+                        ListViewX.Items(Index).ForeColor = Drawing.Color.Green
+                        ListViewX.Items(Index).Checked = False
                     Else
-                        ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Green
-                        ListViewX.Items(_CeCheckWasChecked1).Checked = True
+                        ListViewX.Items(Index).ForeColor = Drawing.Color.Green
+                        ListViewX.Items(Index).Checked = True
                     End If
                 Else
-                    ListViewX.Items(_CeCheckWasChecked1).ForeColor = Drawing.Color.Black
-                    ListViewX.Items(_CeCheckWasChecked1).Checked = False
+                    ListViewX.Items(Index).ForeColor = Drawing.Color.Black
+                    ListViewX.Items(Index).Checked = False
                 End If
             Next
         End With
 
         ' Clears any highlighted row so that only tick state and colour show list membership.
-        For _CeCheckWasChecked1 = ListViewX.SelectedIndices.Count - 1 To 0 Step -1
-            ListViewX.Items(ListViewX.SelectedIndices(_CeCheckWasChecked1)).Selected = False
+        For Index = ListViewX.SelectedIndices.Count - 1 To 0 Step -1
+            ListViewX.Items(ListViewX.SelectedIndices(Index)).Selected = False
         Next
     End Sub
 
