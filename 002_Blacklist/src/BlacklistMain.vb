@@ -104,8 +104,8 @@ Public Class BlacklistMain
     End Sub
 
     ''' <summary>
-    ''' Returns the first root entry that has attribute 256 (FileAttributes.Temporary), which
-    ''' Windows CE sets on storage card folders. Returns Nothing when there is none.
+    ''' Returns the first root entry flagged FileAttributes.Temporary, which Windows CE sets on
+    ''' storage card folders. Returns Nothing when there is none.
     ''' </summary>
     Private Function SeekSD() As String
         On Error Resume Next
@@ -113,7 +113,7 @@ Public Class BlacklistMain
         Dim infos As FileSystemInfo()
         infos = info.GetFileSystemInfos
         For Each current As FileSystemInfo In infos
-            If (Not (CInt(current.Attributes) And 256) = 0) Then
+            If (current.Attributes And FileAttributes.Temporary) = FileAttributes.Temporary Then
                 Return current.FullName
             End If
         Next
@@ -127,19 +127,9 @@ Public Class BlacklistMain
         Application.Exit()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub BlacklistMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
-        Dim value As Integer
-        Dim result As MsgBoxResult
-        Dim [String] As String = SeekSD()
-
-        Select Case result
-            Case MsgBoxResult.Ok
-                Application.Exit()
-        End Select
-
         RegValueOrig = (Registry.LocalMachine.OpenSubKey("software", True).OpenSubKey("Blacklist", True).GetValue("Ringer Original", "").ToString)
-        value = 0
 
         ' The form has zero size and the timer hides it on each tick, so the notification is the
         ' only visible UI.
@@ -198,7 +188,6 @@ Public Class BlacklistMain
     Public Sub LoadConfig()
         Dim _ArrayBuffer As String()
         Dim _CounterBuffer As Integer
-        Dim _ShowRingSetList As Boolean = True
         On Error Resume Next
         NotifyIcn.Visible = False
         _BlackListItems = ""
@@ -295,9 +284,7 @@ Public Class BlacklistMain
 
         If SystemState.PhoneRadioOff = True And _ImsiNumber.Length = 0 Then
 
-            If SystemState.PhoneRadioOff = True Then
-                _ImsiNumber = Registry.GetValue(_SubKeyApplication, "Current SIM", "")
-            End If
+            _ImsiNumber = Registry.GetValue(_SubKeyApplication, "Current SIM", "")
 
         ElseIf _ImsiNumber.Length > 0 Then
             Registry.SetValue(_SubKeyApplication, "Current SIM", _ImsiNumber, RegistryValueKind.String)
@@ -392,16 +379,15 @@ Public Class BlacklistMain
 
     Private Function ConfigNotification() As String
         On Error Resume Next
-        Dim _ass As Assembly = Assembly.GetExecutingAssembly
-        Dim _str As New StringBuilder
+        Dim _Html As New StringBuilder
 
-        _str.Append("<html>" & "<body>")
+        _Html.Append("<html>" & "<body>")
         ' The button names 'Setup' and 'Exit' are what ResponseSubmitted looks for. The labels are
         ' localized, but the names must stay as they are.
-        _str.Append("<br>" & "<center>" & "<input type=button name='Setup' style='font-size: 12px; width: 125px; height: 30px' value='" & _MessageText(0) & "'>")
-        _str.Append("<input type=button name='Exit' style='font-size: 12px; width: 125px; height: 30px' value='" & _MessageText(1) & "'>" & "</br>" & "</center>")
-        _str.Append("</body>" & "</html>")
-        Return _str.ToString
+        _Html.Append("<br>" & "<center>" & "<input type=button name='Setup' style='font-size: 12px; width: 125px; height: 30px' value='" & _MessageText(0) & "'>")
+        _Html.Append("<input type=button name='Exit' style='font-size: 12px; width: 125px; height: 30px' value='" & _MessageText(1) & "'>" & "</br>" & "</center>")
+        _Html.Append("</body>" & "</html>")
+        Return _Html.ToString
 
     End Function
 
@@ -538,7 +524,6 @@ Public Class BlacklistMain
         On Error Resume Next
 
         Dim _ValueBool As Boolean
-        Dim _CountBuffer As Integer
 
         If _AllowVip Then
 
@@ -735,9 +720,8 @@ FailBlock:
 
     Private Sub ControlTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ControlTimer.Tick
         On Error Resume Next
-        Dim _RejectBuffer As Boolean
-        Dim _ValueBool As Boolean = Registry.GetValue(_SubKeyApplication, "Update Config", "0")
-        Dim _Counter As Integer = 0
+        Dim _UpdateConfig As Boolean = Registry.GetValue(_SubKeyApplication, "Update Config", "0")
+        Dim _MissedCalls As Integer = 0
 
         ' Keeps the form hidden and the icon shown on every tick, whatever else changed them.
         If Not Me.Visible = False Then
@@ -754,14 +738,14 @@ FailBlock:
 
         ' A nonzero "Update Config" forces a reload. It is reset to 0 here, and LoadConfig also
         ' resets it, so one request causes one reload.
-        If _ValueBool Then
+        If _UpdateConfig Then
 
             Call LoadConfig()
             Registry.SetValue(_SubKeyApplication, "Update Config", "0", RegistryValueKind.DWord)
 
         End If
 
-        If Not _ValueBool And _ConfigStarted Then
+        If Not _UpdateConfig And _ConfigStarted Then
 
             _ConfigStarted = False
 
@@ -825,16 +809,16 @@ FailBlock:
 
                 ' Takes one off Missed Call Count for the rejected call. A count of 1 deletes the
                 ' value, 3 becomes 2, and 0 or a missing value is left alone.
-                _Counter = CInt(Val(Registry.CurrentUser.OpenSubKey("System", True).OpenSubKey("State", True).OpenSubKey("Phone", True).GetValue("Missed Call Count", "0")))
+                _MissedCalls = CInt(Val(Registry.CurrentUser.OpenSubKey("System", True).OpenSubKey("State", True).OpenSubKey("Phone", True).GetValue("Missed Call Count", "0")))
 
-                Select Case _Counter
+                Select Case _MissedCalls
                     Case 1
 
                         Registry.CurrentUser.OpenSubKey("System", True).OpenSubKey("State", True).OpenSubKey("Phone", True).DeleteValue("Missed Call Count")
 
                     Case Is > 1
 
-                        Registry.CurrentUser.OpenSubKey("System", True).OpenSubKey("State", True).OpenSubKey("Phone", True).SetValue("Missed Call Count", CStr(_Counter - 1), RegistryValueKind.DWord)
+                        Registry.CurrentUser.OpenSubKey("System", True).OpenSubKey("State", True).OpenSubKey("Phone", True).SetValue("Missed Call Count", CStr(_MissedCalls - 1), RegistryValueKind.DWord)
 
                 End Select
                 ' Cleared here so the next idle tick does not decrement the count again.
@@ -855,23 +839,23 @@ FailBlock:
         Dim apiVer As Integer = tapiInstance.NegotiateVersion(0)
         Dim returnvalue As Integer = OpenNETCF.Tapi.NativeTapi.lineGetDevCaps(tapiInstance.hLineApp, 0, apiVer, 0, devCaps.Data)
 
-        Dim _linea As OpenNETCF.Tapi.Line = tapiInstance.CreateLine(0, OpenNETCF.Tapi.LINEMEDIAMODE.DATAMODEM, OpenNETCF.Tapi.LINECALLPRIVILEGE.OWNER)
+        Dim _Line As OpenNETCF.Tapi.Line = tapiInstance.CreateLine(0, OpenNETCF.Tapi.LINEMEDIAMODE.DATAMODEM, OpenNETCF.Tapi.LINECALLPRIVILEGE.OWNER)
         Dim _OperatorInfo As New LINEOPERATOR
         ' New Byte(n) has n + 1 elements, one more than SizeOf.
         Dim _buffer As Byte() = New Byte(_OperatorInfo.SizeOf) {}
-        returnvalue = CellTSP.lineGetCurrentOperator(_linea.hLine, _buffer)
+        returnvalue = CellTSP.lineGetCurrentOperator(_Line.hLine, _buffer)
         ByteCopy.ByteArrayToStruct(_buffer, _OperatorInfo)
 
         If Enable = False Then
 
-            CellTSP.lineSetEquipmentState(_linea.hLine, 4)
+            CellTSP.lineSetEquipmentState(_Line.hLine, 4)
             tapiInstance.Shutdown()
             ctrlpolicy = False
 
         ElseIf Enable = True Then
 
-            CellTSP.lineSetEquipmentState(_linea.hLine, 5)
-            CellTSP.lineRegister(_linea.hLine, 1, Nothing, 0)
+            CellTSP.lineSetEquipmentState(_Line.hLine, 5)
+            CellTSP.lineRegister(_Line.hLine, 1, Nothing, 0)
             tapiInstance.Shutdown()
             ctrlpolicy = True
 
@@ -895,7 +879,7 @@ FailBlock:
 
             Info.FileName = "\windows\Blacklist Setting.exe"
 
-            Dim pro = Process.Start(Info)
+            Process.Start(Info)
 
 
         ElseIf e.Response.Contains("Exit") Then
@@ -908,8 +892,8 @@ FailBlock:
             Registry.SetValue("HKEY_CURRENT_USER\" & RingKey, "Script", _RingScriptOriginal)
             ' Clearing Ring Default and the saved RingTone0 makes the next start capture the ring
             ' tone afresh.
-            Registry.SetValue("HKEY_LOCAL_MACHINE\software\Blacklist", "Ring Default", "0", RegistryValueKind.DWord)
-            Registry.SetValue("HKEY_LOCAL_MACHINE\software\Blacklist", "RingTone0", "", RegistryValueKind.String)
+            Registry.SetValue(_SubKeyApplication, "Ring Default", "0", RegistryValueKind.DWord)
+            Registry.SetValue(_SubKeyApplication, "RingTone0", "", RegistryValueKind.String)
 
             Application.Exit()
 
@@ -923,11 +907,6 @@ FailBlock:
     End Sub 'InitializePowerManager
 
     Private Sub OnPowerNotify(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim newState As PowerManager.PowerManager.SystemPowerStates
-        Dim deviceId As Int32
-        Dim batteryFullWrn As Int32
-        Dim deviceFlag As Int32
-
         Dim _pwrInfo As New PowerManager.PowerManager.PowerInfo
 
     End Sub 'OnPowerNotify
