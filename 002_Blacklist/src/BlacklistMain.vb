@@ -26,7 +26,7 @@ Public Class BlacklistMain
     Private Declare Sub keybd_event Lib "coredll.dll" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
     Private Declare Sub ShowWindow Lib "coredll.dll" (ByVal hWnd As IntPtr, ByVal nCmdShow As Integer)
     Public RegValueOrig As String
-    Public RingKey As String = "ControlPanel\Sounds\RingTone0" 'ControlPanel\Sounds\RingTone0
+    Public RingKey As String = "ControlPanel\Sounds\RingTone0"
     Dim _TimeAm As String = Nothing
     Dim _TimePm As String = Nothing
     Dim _AmTime As String()

@@ -15,7 +15,7 @@ End Structure
 Friend Class ImsiNum
 
     Private Declare Function lineGetGeneralInfo Lib "cellcore.dll" _
-    (ByVal hLigne As IntPtr, ByVal lpLineGeneralInfo() As Byte) As Integer
+    (ByVal hLine As IntPtr, ByVal lpLineGeneralInfo() As Byte) As Integer
 
 
     Public Shared Function GetGeneralInfo(ByVal l As OpenNETCF.Tapi.Line) As GeneralInfo
@@ -34,7 +34,7 @@ Friend Class ImsiNum
         SubscriberNumberLen = BitConverter.ToInt32(B, 44)
         ' Both are byte values counted from the start of B, so 24 bytes decode to 12 characters.
         SubscriberNumberPtr = BitConverter.ToInt32(B, 48)
-        f.SubscriberNumber = System.Text.Encoding.Unicode.GetString(B, SubscriberNumberPtr, SubscriberNumberLen).ToString
+        f.SubscriberNumber = System.Text.Encoding.Unicode.GetString(B, SubscriberNumberPtr, SubscriberNumberLen)
         ' Removes every NUL, not only a trailing one.
         f.SubscriberNumber = f.SubscriberNumber.Replace(Chr(0), "")
 
