@@ -153,13 +153,6 @@ Namespace Microsoft.WindowsCE.Forms
 
 End Namespace
 
-Namespace Microsoft.WindowsMobile.Forms
-
-    Public Class ChooseContactDialog
-    End Class
-
-End Namespace
-
 Namespace Microsoft.WindowsMobile.PocketOutlook
 
     Public Class OutlookSession

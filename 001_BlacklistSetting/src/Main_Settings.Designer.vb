@@ -1,6 +1,5 @@
 Imports Microsoft.WindowsMobile
 Imports Microsoft.WindowsMobile.Status
-Imports Microsoft.WindowsMobile.Forms
 Imports Microsoft.WindowsCE.Forms
 Imports System.Threading
 

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports Microsoft.WindowsMobile
-Imports Microsoft.WindowsMobile.Forms
 Imports Microsoft.WindowsMobile.PocketOutlook
 Partial Public Class Main_Settings
     Inherits System.Windows.Forms.Form

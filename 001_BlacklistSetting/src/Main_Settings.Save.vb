@@ -1,7 +1,6 @@
 Imports Microsoft.WindowsCE.Forms
 Imports Microsoft.WindowsMobile.Status
 Imports Microsoft.Win32
-Imports Microsoft.WindowsMobile.Forms
 Imports System.IO
 Partial Public Class Main_Settings
     Inherits System.Windows.Forms.Form
